@@ -43,6 +43,16 @@ Module ModPDFv2
     ''' needs sTabVertical visible. Chart and panel properties changed for capture are set back
     ''' afterwards, some to saved values and some to fixed defaults such as border width 2.
     ''' </summary>
+    ''' <summary>
+    ''' PDFsharp 6 takes images from a stream: the bitmap goes through a PNG in memory.
+    ''' </summary>
+    Private Function ImagenPDF(ByVal Imagen As Image) As XImage
+        Dim ms As New IO.MemoryStream
+        Imagen.Save(ms, Imaging.ImageFormat.Png)
+        ms.Position = 0
+        Return XImage.FromStream(ms)
+    End Function
+
     Public Sub CrearPDF(Nombre As String, IndFilaIn() As Integer)
         ' Si IndFilaIn(0) = -1 --> No imprimimos el grafico principal.
         ' Si IndFilaIn(1) = -1 --> No imprimimos la grafica Vertical 1.
@@ -54,6 +64,7 @@ Module ModPDFv2
         Dim AnchoOriginalGrafico As Integer = frmMain.chartTest.Width
 
         Try
+            If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New ResolverFuentesPDF
             'Si el punto cero debe estar en 360, la grafica estará desplazada.
             'En este caso, reducimos nuestro campo de visión al rango: 0...270
             Dim PuntoCero As Boolean = False
@@ -80,9 +91,9 @@ Module ModPDFv2
             ' Pages are added only by the two blocks below. With neither, the document stays empty
             ' and nothing is saved.
             Dim PdfDoc As New PdfDocument
-            Dim fontBasicoBN As XFont = New XFont(NOMBRE_FUENTE, 12, XFontStyle.Bold Or XFontStyle.Underline)
-            Dim fontStdBN As XFont = New XFont(NOMBRE_FUENTE, 11, XFontStyle.Regular)
-            Dim fontTitulo As XFont = New XFont("Calibri", 28, XFontStyle.Bold)
+            Dim fontBasicoBN As XFont = New XFont(NOMBRE_FUENTE, 12, XFontStyleEx.Bold Or XFontStyleEx.Underline)
+            Dim fontStdBN As XFont = New XFont(NOMBRE_FUENTE, 11, XFontStyleEx.Regular)
+            Dim fontTitulo As XFont = New XFont("Calibri", 28, XFontStyleEx.Bold)
             Dim BaseLogo As Double = 28.285721285714
 
             If (frmMain.sTabHorizontal.Visible And (IndFila > -1)) Then
@@ -143,7 +154,7 @@ Module ModPDFv2
                 ' bottom edges of the render fall outside it.
                 Dim bmpChart As New Bitmap(frmMain.chartTest.Width - 20, frmMain.chartTest.Height - 10)
                 frmMain.chartTest.DrawToBitmap(bmpChart, frmMain.chartTest.DisplayRectangle)
-                Dim ChartImage As XImage = XImage.FromGdiPlusImage(bmpChart)
+                Dim ChartImage As XImage = ImagenPDF(bmpChart)
                 frmMain.chartTest.ChartAreas(0).Visible = True
                 frmMain.chartTest.Legends(0).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
                 frmMain.chartTest.Legends(0).ShadowColor = Color1
@@ -181,10 +192,10 @@ Module ModPDFv2
                 ' from y 77 to 585.
                 gfxHor.DrawLine(New XPen(XColor.FromArgb(0, 0, 0)), 600, 77, 600, 585)
                 'Información del documento
-                Dim fontGranTitulo As XFont = New XFont(NOMBRE_FUENTE, 21, XFontStyle.Bold)
+                Dim fontGranTitulo As XFont = New XFont(NOMBRE_FUENTE, 21, XFontStyleEx.Bold)
                 gfxHor.DrawString(IdTest, fontGranTitulo, XBrushes.Black, 25, 70, XStringFormat.TopLeft)
 
-                Dim fontFecha As XFont = New XFont(NOMBRE_FUENTE, 12, XFontStyle.Regular)
+                Dim fontFecha As XFont = New XFont(NOMBRE_FUENTE, 12, XFontStyleEx.Regular)
                 ' VB's string conversion of a midnight Date gives only the date, in the current
                 ' culture's short format. The time comes from Now separately.
                 Dim TextoFecha As String = "Archivo generado el " & DateTime.Today.Date & " a las " & Format(Now, "HH:mm")
@@ -211,7 +222,7 @@ Module ModPDFv2
                 gfxHor.DrawString(TextoConfiguracion, fontFecha, XBrushes.Black, 590 - gfxHor.MeasureString(TextoConfiguracion, fontFecha).Width, AnchoPage1 - 50, XStringFormat.TopLeft)
 
                 'Logotipo de la empresa.
-                fontStdBN = New XFont(NOMBRE_FUENTE, 11, XFontStyle.Regular)
+                fontStdBN = New XFont(NOMBRE_FUENTE, 11, XFontStyleEx.Regular)
                 ' Footer frame at y 565 (595 - 30), 568 wide.
                 Box(10, AnchoPage1 - 30, 568, 20, fontStdBN, TextoExtra, gfxHor, True, Transp, Negro, XStringAlignment.Near, XLineAlignment.Center)
                 Dim ColBasica As Integer = 94
@@ -220,7 +231,7 @@ Module ModPDFv2
                 Dim ComienzoX As Integer = 610
                 Dim ComienzoY As Integer = 15
 
-                Dim ImageLogo As XImage = frmMain.pboxLogo.Image
+                Dim ImageLogo As XImage = ImagenPDF(frmMain.pboxLogo.Image)
                 Dim AnchoLogo As Double = 1.7 * BaseLogo
                 ' Keeps the logo's aspect ratio. AnchoLogo is the drawn height, 1.7 * 28.2857 =
                 ' 48.09, and AltoLogo the drawn width. A 200 x 100 logo is drawn 96.17 wide and
@@ -232,7 +243,7 @@ Module ModPDFv2
                 ComienzoY = ComienzoY + AnchoLogo + 10
 
                 ' Dibujamos el encabezado de resultados 
-                Dim fontINF_RES_SUBTITULO As XFont = New XFont(NOMBRE_FUENTE, 19, XFontStyle.Bold Or XFontStyle.Underline)
+                Dim fontINF_RES_SUBTITULO As XFont = New XFont(NOMBRE_FUENTE, 19, XFontStyleEx.Bold Or XFontStyleEx.Underline)
                 ' Centred over the right-hand column: 842 - (842 - 610 + 10) / 2 = 721.
                 gfxHor.DrawString("Informe de resultados", fontINF_RES_SUBTITULO, XBrushes.Black, AlturaPage1 - ((AlturaPage1 - ComienzoX + 10) / 2), ComienzoY, XStringFormat.TopCenter)
 
@@ -342,7 +353,7 @@ Module ModPDFv2
                 If (frmMain.sTabVertical.Visible And ((IndFilaIn(1) > -1) Or (IndFilaIn(2) > -1) Or (IndFilaIn(3) > -1))) Then
                     ' The page number appears only when a second page will follow. The condition
                     ' repeats the one that opens page 2.
-                    Dim fontPaginas As XFont = New XFont(NOMBRE_FUENTE, 10, XFontStyle.Regular)
+                    Dim fontPaginas As XFont = New XFont(NOMBRE_FUENTE, 10, XFontStyleEx.Regular)
                     gfxHor.DrawString("Pag. 1/2", fontPaginas, XBrushes.Black, AlturaPage1 - 40, AnchoPage1 - 15, XStringFormat.TopLeft)
                 End If
 
@@ -355,7 +366,7 @@ Module ModPDFv2
                 '************************************************************
                 '   EJE X
                 If (frmMain.rbtnVisual_Polar.Checked) Then
-                    Dim fontEjes As XFont = New XFont(NOMBRE_FUENTE, 10, XFontStyle.Regular)
+                    Dim fontEjes As XFont = New XFont(NOMBRE_FUENTE, 10, XFontStyleEx.Regular)
                     ' Centred in a 100 x 50 rectangle, so the text centre is at (300, 527).
                     gfxHor.DrawString("Grados [º]", fontEjes, ObtenerColor(Negro), New XRect(250, 502, 100, 50), formato)
                 End If
@@ -370,7 +381,7 @@ Module ModPDFv2
                     ComienzoLeyendaY = 472
                     For Each objSerie As DataVisualization.Charting.Series In frmMain.chartTest.Series
                         If objSerie.Enabled Then
-                            Box(60, ComienzoLeyendaY, 90, 15, New XFont(NOMBRE_FUENTE, 9, XFontStyle.Regular), objSerie.Name, gfxHor, False, Blanco, Negro, XStringAlignment.Near, XLineAlignment.Center)
+                            Box(60, ComienzoLeyendaY, 90, 15, New XFont(NOMBRE_FUENTE, 9, XFontStyleEx.Regular), objSerie.Name, gfxHor, False, Blanco, Negro, XStringAlignment.Near, XLineAlignment.Center)
                             ComienzoLeyendaY = ComienzoLeyendaY + 15
                         End If
 
@@ -379,7 +390,7 @@ Module ModPDFv2
                     ComienzoLeyendaY = 463
                     For Each objSerie As DataVisualization.Charting.Series In frmMain.chartTest.Series
                         If objSerie.Enabled Then
-                            Box(60, ComienzoLeyendaY, 90, 15, New XFont(NOMBRE_FUENTE, 9, XFontStyle.Regular), objSerie.Name, gfxHor, False, Blanco, Negro, XStringAlignment.Near, XLineAlignment.Center)
+                            Box(60, ComienzoLeyendaY, 90, 15, New XFont(NOMBRE_FUENTE, 9, XFontStyleEx.Regular), objSerie.Name, gfxHor, False, Blanco, Negro, XStringAlignment.Near, XLineAlignment.Center)
                             ComienzoLeyendaY = ComienzoLeyendaY + 15
                         End If
 
@@ -397,7 +408,7 @@ Module ModPDFv2
                     ' Rotates -90 degrees about (315, 200) so the title reads bottom to top beside
                     ' the y axis.
                     gfxVertical.RotateAtTransform(-90, New XPoint(315, 200))
-                    gfxVertical.DrawString("Candelas [cd]", New XFont(NOMBRE_FUENTE, 10, XFontStyle.Regular), XBrushes.Black, New XPoint(260, 190), formato)
+                    gfxVertical.DrawString("Candelas [cd]", New XFont(NOMBRE_FUENTE, 10, XFontStyleEx.Regular), XBrushes.Black, New XPoint(260, 190), formato)
                 End If
 
                 'FIN del grafico principal.
@@ -418,7 +429,7 @@ Module ModPDFv2
                 Dim gfxVert As XGraphics = XGraphics.FromPdfPage(PDFPage2)
 
                 ' Logotipo de la empresa.
-                Dim ImageLogo As XImage = frmMain.pboxLogo.Image
+                Dim ImageLogo As XImage = ImagenPDF(frmMain.pboxLogo.Image)
                 Dim AnchoLogo As Double = 1.7 * BaseLogo
                 Dim AltoLogo As Double = ImageLogo.Width * AnchoLogo / ImageLogo.Height
                 gfxVert.DrawImage(ImageLogo, 25, 10, AltoLogo, AnchoLogo)
@@ -431,7 +442,7 @@ Module ModPDFv2
                 ' adds one to the count.
                 Dim cResgitros As Integer = 0
                 Dim DivTotal As Double = 0
-                Dim SubtitulosTerna As XFont = New XFont(NOMBRE_FUENTE, 12, XFontStyle.Underline)
+                Dim SubtitulosTerna As XFont = New XFont(NOMBRE_FUENTE, 12, XFontStyleEx.Underline)
                 Dim FilaM As Integer = 0
                 Dim ColuM As Integer = 0
                 Dim FilaA As Integer = 0
@@ -496,7 +507,7 @@ Module ModPDFv2
                     ' DrawImage below scales to an explicit size.
                     bmpChart.SetResolution(300, 300)
                     frmMain.ChartVertical2.DrawToBitmap(bmpChart, frmMain.ChartVertical2.DisplayRectangle)
-                    Dim ChartImage As XImage = XImage.FromGdiPlusImage(bmpChart)
+                    Dim ChartImage As XImage = ImagenPDF(bmpChart)
                     ' Guardamos a fichero el grafico actual al tamaño minimo para poder redimensionar la hoja y guardar un fichero
                     ' mas comprimido.
                     Dim AltoChartImage As Integer = CInt(Altura / RatioLat) / (ChartImage.Width / ChartImage.Height)
@@ -508,7 +519,7 @@ Module ModPDFv2
                     Dim bmpChart2 As New Bitmap(frmMain.ChartVertical2.Width, frmMain.ChartVertical2.Height)
                     bmpChart2.SetResolution(300, 300)
                     frmMain.ChartVertical2.DrawToBitmap(bmpChart2, frmMain.ChartVertical2.DisplayRectangle)
-                    Dim ChartImage2 As XImage = XImage.FromGdiPlusImage(bmpChart2)
+                    Dim ChartImage2 As XImage = ImagenPDF(bmpChart2)
                     ' The legend image sits at (340, 120), at the same size as the plot image.
                     gfxVert.DrawImage(ChartImage2, 340, 120, CInt(Altura / RatioLat), AltoChartImage)
 
@@ -574,7 +585,7 @@ Module ModPDFv2
                     Dim bmpChart As New Bitmap(frmMain.ChartVertical1.Width, frmMain.ChartVertical1.Height)
                     bmpChart.SetResolution(300, 300)
                     frmMain.ChartVertical1.DrawToBitmap(bmpChart, frmMain.ChartVertical1.DisplayRectangle)
-                    Dim ChartImage As XImage = XImage.FromGdiPlusImage(bmpChart)
+                    Dim ChartImage As XImage = ImagenPDF(bmpChart)
                     ' Guardamos a fichero el grafico actual al tamaño minimo para poder redimensionar la hoja y guardar un fichero
                     ' mas comprimido.
                     If (PuntoCero) Then
@@ -592,7 +603,7 @@ Module ModPDFv2
                     Dim bmpChart2 As New Bitmap(frmMain.ChartVertical1.Width, frmMain.ChartVertical1.Height)
                     bmpChart2.SetResolution(300, 300)
                     frmMain.ChartVertical1.DrawToBitmap(bmpChart2, frmMain.ChartVertical1.DisplayRectangle)
-                    Dim ChartImage2 As XImage = XImage.FromGdiPlusImage(bmpChart2)
+                    Dim ChartImage2 As XImage = ImagenPDF(bmpChart2)
                     ' The legend goes at the left edge, 120 down.
                     gfxVert.DrawImage(ChartImage2, 0, 120, CInt(Altura / RatioLat), AltoChartImage)
                     ' Mostramos el grafico original
@@ -666,7 +677,7 @@ Module ModPDFv2
                     Dim bmpChart As New Bitmap(frmMain.ChartVertical3.Width - 0, frmMain.ChartVertical3.Height - 0)
                     bmpChart.SetResolution(300, 300)
                     frmMain.ChartVertical3.DrawToBitmap(bmpChart, frmMain.ChartVertical3.DisplayRectangle)
-                    Dim ChartImage As XImage = XImage.FromGdiPlusImage(bmpChart)
+                    Dim ChartImage As XImage = ImagenPDF(bmpChart)
                     ' Guardamos a fichero el grafico actual al tamaño minimo para poder redimensionar la hoja y guardar un fichero
                     ' mas comprimido.
                     Dim AnchoChartImage As Integer = CInt(Altura / RatioLat)
@@ -680,7 +691,7 @@ Module ModPDFv2
                     Dim bmpChart2 As New Bitmap(frmMain.ChartVertical3.Width, frmMain.ChartVertical3.Height)
                     bmpChart2.SetResolution(300, 300)
                     frmMain.ChartVertical3.DrawToBitmap(bmpChart2, frmMain.ChartVertical3.DisplayRectangle)
-                    Dim ChartImage2 As XImage = XImage.FromGdiPlusImage(bmpChart2)
+                    Dim ChartImage2 As XImage = ImagenPDF(bmpChart2)
                     ' The legend goes at x 0, y 350.
                     gfxVert.DrawImage(ChartImage2, 0, 350, CInt(Altura / RatioLat), AltoChartImage)
 
@@ -730,7 +741,7 @@ Module ModPDFv2
 
                 ' INFO GENERAL.
                 '   ID Test.
-                Dim fontGranTitulo As XFont = New XFont(NOMBRE_FUENTE, 21, XFontStyle.Bold)
+                Dim fontGranTitulo As XFont = New XFont(NOMBRE_FUENTE, 21, XFontStyleEx.Bold)
                 gfxVert.DrawString(IdTest, fontGranTitulo, XBrushes.Black, 25, 70, XStringFormat.TopLeft)
 
                 'Cuadrado mostrando la colorimetria.
@@ -756,7 +767,7 @@ Module ModPDFv2
                 ' The bitmap is 10 px narrower than the picture box, so the right edge of the
                 ' render falls outside it.
                 frmMain.pboxColor.DrawToBitmap(bmpColor, frmMain.pboxColor.DisplayRectangle)
-                Dim ImageInf As XImage = XImage.FromGdiPlusImage(bmpColor)
+                Dim ImageInf As XImage = ImagenPDF(bmpColor)
                 gfxVert.DrawImage(ImageInf, ComienzoX, ComienzoY, CanPosX, CanPosY)
 
                 '=======================================================================
@@ -832,7 +843,7 @@ Module ModPDFv2
 
                     Mostrar_Informe_Resultados(gfxVert, ColuA2, FilaA2, AnchoCeldas1, AltoCelda, AnchoCeldas1, AnchoCeldas2, Altura, Anchura, fontStdBN, fontBasicoBN)
                 End If
-                fontStdBN = New XFont(NOMBRE_FUENTE, 11, XFontStyle.Regular)
+                fontStdBN = New XFont(NOMBRE_FUENTE, 11, XFontStyleEx.Regular)
                 Dim TextoFecha2 As String = "Archivo generado el " & DateTime.Today.Date & " a las " & Format(Now, "HH:mm")
                 gfxVert.DrawString(TextoFecha2, fontStdBN, XBrushes.Black, 13, Anchura - 50, XStringFormat.TopLeft)
 
@@ -841,7 +852,7 @@ Module ModPDFv2
                 ' CONTENIDOS en la cabecera del PDF.
                 ' Numero de pagina.
                 If (frmMain.sTabHorizontal.Visible And (IndFilaIn(0) > -1)) Then
-                    Dim fontPaginas As XFont = New XFont(NOMBRE_FUENTE, 10, XFontStyle.Regular)
+                    Dim fontPaginas As XFont = New XFont(NOMBRE_FUENTE, 10, XFontStyleEx.Regular)
                     ' The page number appears only when page 1 exists, matching the check on page
                     ' 1.
                     gfxVert.DrawString("Pag. 2/2", fontPaginas, XBrushes.Black, Altura - 40, Anchura - 15, XStringFormat.TopLeft)
@@ -968,8 +979,8 @@ Module ModPDFv2
             Dim AnchoCeldas1 As Integer = 80
             Dim AnchoCeldas2 As Integer = 60
             Dim AltoCelda As Integer = 17
-            Dim SubTitulosTerna As XFont = New XFont(NOMBRE_FUENTE, 12, XFontStyle.Bold Or XFontStyle.Underline)
-            Dim fontStdBN As XFont = New XFont(NOMBRE_FUENTE, 11, XFontStyle.Regular)
+            Dim SubTitulosTerna As XFont = New XFont(NOMBRE_FUENTE, 12, XFontStyleEx.Bold Or XFontStyleEx.Underline)
+            Dim fontStdBN As XFont = New XFont(NOMBRE_FUENTE, 11, XFontStyleEx.Regular)
             Dim tmpTitulo As String = "c0"
             If IndiceTest = 1 Then tmpTitulo = "c120"
             If IndiceTest = 2 Then tmpTitulo = "c240"
@@ -1019,8 +1030,8 @@ Module ModPDFv2
             Dim AnchoCeldas1 As Integer = 80
             Dim AnchoCeldas2 As Integer = 60
             Dim AltoCelda As Integer = 17
-            Dim SubTitulosTerna As XFont = New XFont(NOMBRE_FUENTE, 12, XFontStyle.Bold Or XFontStyle.Underline)
-            Dim fontStdBN As XFont = New XFont(NOMBRE_FUENTE, 11, XFontStyle.Regular)
+            Dim SubTitulosTerna As XFont = New XFont(NOMBRE_FUENTE, 12, XFontStyleEx.Bold Or XFontStyleEx.Underline)
+            Dim fontStdBN As XFont = New XFont(NOMBRE_FUENTE, 11, XFontStyleEx.Regular)
             Y = Y
             gfx.DrawString(" Resultados Colorimetría: ", SubTitulosTerna, XBrushes.Black, X, Y, XStringFormat.TopLeft)
 
@@ -1147,7 +1158,7 @@ Module ModPDFv2
     ''' </summary>
     Private Sub Mostrar_Informe_Resultados(ByRef gfx As XGraphics, X As Integer, ByRef Y As Integer, AnchoCelda As Integer, AltoCelda As Integer, AnchoCelda1 As Integer, AnchoCelda2 As Integer, AnchoPagina As Integer, AltoPagina As Integer, fontStdIn As XFont, fontPrincipal As XFont)
         Try
-            Dim fontStdBN As XFont = New XFont(NOMBRE_FUENTE, 11, XFontStyle.Regular)
+            Dim fontStdBN As XFont = New XFont(NOMBRE_FUENTE, 11, XFontStyleEx.Regular)
             ' The heading takes the style of fontPrincipal at 12 points. Both callers pass a bold
             ' underlined font.
             Dim fontDetalles As XFont = New XFont(NOMBRE_FUENTE, 12, fontPrincipal.Style)

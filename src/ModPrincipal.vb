@@ -6,6 +6,11 @@ Module ModPrincipal
     Public Const CTE_TEST_HORIZONTAL As String = "Horz."
     Public ColorMarca As System.Drawing.Color = System.Drawing.Color.LightBlue
     Public ColorFilaGrid As System.Drawing.Color = System.Drawing.Color.LightSkyBlue
+    Public Enum enumDistribuidor
+        TELSAREX
+        DORVERIA
+        DALLETRA
+    End Enum
 #End Region
 
 #Region "Propiedades"

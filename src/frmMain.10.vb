@@ -10,6 +10,7 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
 #Region " GESTIONA LA TABLA DE ESTADOS ACTUALES E IO "
+    Private Delegate Sub delegate_ActualizarInfo(ByVal velocidadreal As Decimal, ByVal posActual As Decimal)
     ''' <summary>
     ''' Actualiza la tabla de estados IO y de la mesa
     ''' </summary>

@@ -58,4 +58,38 @@ Partial Class frmMain
     Friend WithEvents cVer As DataGridViewCheckBoxColumn
     Friend WithEvents cNombre As DataGridViewTextBoxColumn
     Friend WithEvents cNumPtos As DataGridViewTextBoxColumn
+    Friend WithEvents cMax As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cMin As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cMedia As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cMediana As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cPercentil As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cDesTip As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cRPM As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cTVuelta As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cTipoTest As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cCSV As DevComponents.DotNetBar.Controls.DataGridViewButtonXColumn
+    Friend WithEvents cBorrar As DevComponents.DotNetBar.Controls.DataGridViewButtonXColumn
+    Friend WithEvents lblPanelInfo As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents picPanelInfo As System.Windows.Forms.PictureBox
+    Friend WithEvents PanelEx1 As DevComponents.DotNetBar.PanelEx
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents rbnMovimientoAbsoluto As System.Windows.Forms.RadioButton
+    Friend WithEvents rbnMovimientoRelativo As System.Windows.Forms.RadioButton
+    Friend WithEvents btnAvanzarMjog As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents btnRetrocederMJog As DevComponents.DotNetBar.ButtonX
+    Friend WithEvents chkTestSectorial As System.Windows.Forms.CheckBox
+    Friend WithEvents txtTestVertTextoLibre_1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtTestVertTextoLibre_2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtTestVertTextoLibre_3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtColorIALA As System.Windows.Forms.TextBox
+    Friend WithEvents txtTituloPDF As System.Windows.Forms.TextBox
+    Friend WithEvents lnkColdstart As System.Windows.Forms.LinkLabel
+    Friend WithEvents tooltipAyuda As DevComponents.DotNetBar.SuperTooltip
 End Class

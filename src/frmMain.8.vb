@@ -386,7 +386,7 @@ Partial Public Class frmMain
                     respuesta = S310_NUMLICENCIA_MEXICO
                 End If
 
-                If respuesta.Trim = S310_NUMLICENCIA_MEXICO Or respuesta.Trim = S310_NUMLICENCIA_INOCAR Then
+                If respuesta.Trim = S310_NUMLICENCIA_MEXICO Or respuesta.Trim = S310_NUMLICENCIA_DALLETRA Then
                     'Modificacion para poder configurar la mesa de forma automática en otros idiomas diferentes al español o inglés.
                     mvarEsMesaManual = False
                     'poner a cero cualquier motor que haya podido quedar habilitado

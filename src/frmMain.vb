@@ -26,23 +26,24 @@ Partial Public Class frmMain
         ' the panel. ReleaseCapture must come first, or the control keeps the mouse.
         SendMessage(pnlProgreso.Handle, &H112, &HF012, 0)
     End Sub
+    Private Declare Function ReleaseCapture Lib "user32.dll" () As Boolean
+    Private Declare Function SendMessage Lib "user32.dll" Alias "SendMessageA" (ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     Dim com As SerialPort
+    Friend mvarVersionActual As enumDistribuidor
 
     ''' <summary>
     ''' The sound file is expected in the application folder.
     ''' </summary>
     Private MELODIA As String = My.Application.Info.DirectoryPath & "\ecarr.wav"
 
-    Private frmDlg As origenParametros
     Private mvarHayConexionFotometro As Boolean = False
     Private mvarHayConexionMesa As Boolean = False
     Private mvarEsMesaManual As Boolean = False
     Private mvarRespuestaLogMesa As String = ""
-    Private San As frmSAN
 
     Private mvarModoInterrogacionContinua As Boolean = False
     Private mvarMovimientoContinuo As Boolean = False
-    Private MODODEBUG As Boolean = False
+    Friend MODODEBUG As Boolean = False
     Private mvarMiTramaFicticia() As String = Nothing
 
     Private CTE_MODO_TEST As Boolean = False
@@ -600,8 +601,6 @@ Partial Public Class frmMain
             BCC = "  "
         End Try
     End Function
-
-    Dim kbdhook As Helper.KeyboardHook
 
     Public Delegate Sub InformarTestFinalizadoHabilitarControles_Delegate()
     Public invk_InformarTestFinalizadoHabilitarControles As InformarTestFinalizadoHabilitarControles_Delegate = New InformarTestFinalizadoHabilitarControles_Delegate(AddressOf InformarTestFinalizadoHabilitarControles)
