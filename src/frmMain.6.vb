@@ -466,7 +466,18 @@ Partial Public Class frmMain
         End Try
     End Sub
 
+    Private Reproductor As System.Media.SoundPlayer
+
     Private Sub Alarma_Musical(Interruptor As Boolean)
+        Try
+            If Interruptor Then
+                Reproductor = New System.Media.SoundPlayer(MELODIA)
+                Reproductor.Play()
+            ElseIf Reproductor IsNot Nothing Then
+                Reproductor.Stop()
+            End If
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub rbnMaxima_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbnMedia.CheckedChanged, rbnMinima.CheckedChanged, rbnPercentil.CheckedChanged, rbnMaxima.CheckedChanged

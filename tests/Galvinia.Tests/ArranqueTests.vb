@@ -1,0 +1,18 @@
+Public Class ArranqueTests
+    <Fact>
+    Public Sub ArrancaConPuertosPestanasYPanelDeConexiones()
+        Ui.Arrancar()
+        Ui.Ejecutar(Sub()
+                        With Ui.Principal
+                            Dim Activos = Galvinia.My.MySettings.Default.TestsActivos
+                            Assert.Contains("/dev/ttyUSB90", .cmbPuertosFotometro.Items.Cast(Of String))
+                            Assert.Contains("/dev/ttyUSB91", .cmbPuertosMesa.Items.Cast(Of String))
+                            Assert.True(.pnlConexiones.Visible)
+                            Assert.Equal(Activos <> 2, .sTabHorizontal.Visible)
+                            Assert.Equal(Activos <> 1, .sTabVertical.Visible)
+                            Assert.Equal(0, .dgvResultados.Rows.Count)
+                            Assert.False(.pnlResultados.Visible)
+                        End With
+                    End Sub)
+    End Sub
+End Class
