@@ -1,0 +1,51 @@
+#!/bin/bash
+# Runs a command against the stand-in for the photometer and the rotary table's motor controller
+# (Devices.exe, built beforehand by the caller; DEVICES_EXE overrides its path).
+# Two socat pty pairs: the program sees /dev/ttyUSB90 (photometer) and /dev/ttyUSB91 (table);
+# the stand-in opens the far ends. Mono gets a MONO_CONFIG that lets SerialPort.Open work on a pty.
+# Usage: stubs/Devices/start.sh mono src/bin/Debug/net48/Galvinia.exe
+#        stubs/Devices/start.sh xvfb-run -a mono xunit.console.exe Tests.dll
+set -u
+here=$(cd "$(dirname "$0")" && pwd)
+exe=${DEVICES_EXE:-$here/bin/Debug/net48/Devices.exe}
+[ -f "$exe" ] || { echo "start.sh: $exe not built" >&2; exit 2; }
+[ $# -gt 0 ] || { echo "usage: $0 command [args...]" >&2; exit 2; }
+
+tmp=$(mktemp -d /tmp/galvinia-devices.XXXXXX)
+pids=()
+cleanup() {
+    for p in "${pids[@]}"; do kill "$p" 2>/dev/null; done
+    for p in "${pids[@]}"; do wait "$p" 2>/dev/null; done
+    for l in /dev/ttyUSB90 /dev/ttyUSB91; do
+        [ -L "$l" ] && [ ! -e "$l" ] && rm -f "$l"
+    done
+    rm -rf "$tmp"
+}
+trap cleanup EXIT
+trap 'exit 130' INT TERM
+
+# Stale links from an earlier run are replaced.
+for l in /dev/ttyUSB90 /dev/ttyUSB91; do [ -L "$l" ] && rm -f "$l"; done
+socat pty,raw,echo=0,link=/dev/ttyUSB90 pty,raw,echo=0,link="$tmp/photometer" & pids+=($!)
+socat pty,raw,echo=0,link=/dev/ttyUSB91 pty,raw,echo=0,link="$tmp/table" & pids+=($!)
+for i in $(seq 50); do
+    [ -e /dev/ttyUSB90 ] && [ -e /dev/ttyUSB91 ] && [ -e "$tmp/photometer" ] && [ -e "$tmp/table" ] && break
+    sleep 0.1
+done
+
+mono "$exe" "$tmp/photometer" "$tmp/table" >"$tmp/devices.log" 2>&1 & pids+=($!)
+for i in $(seq 100); do
+    grep -q "Devices ready" "$tmp/devices.log" && break
+    sleep 0.1
+done
+grep -q "Devices ready" "$tmp/devices.log" || { echo "start.sh: stand-in did not start" >&2; cat "$tmp/devices.log" >&2; exit 1; }
+
+# MonoPosixHelper's set_signal (DTR/RTS) fails on a pty, and so does set_attributes once the pty
+# already has the requested speed (a second Open: glibc's tcsetattr sees the pty drop PARENB/CS7).
+# Both are mapped to a harmless call, before the library's own dllmap line; socat keeps the pty raw.
+sed '0,/<dllmap dll="MonoPosixHelper"/s||<dllmap dll="MonoPosixHelper"><dllentry dll="libc.so.6" name="set_signal" target="getpid"/><dllentry dll="libc.so.6" name="set_attributes" target="getpid"/></dllmap>\n&|' \
+    /etc/mono/config >"$tmp/mono-config"
+export MONO_CONFIG=$tmp/mono-config
+export MONO_IOMAP=all
+
+"$@"
