@@ -3,10 +3,13 @@
 # (Devices.exe, built beforehand by the caller; DEVICES_EXE overrides its path).
 # Two socat pty pairs: the program sees /dev/ttyUSB90 (photometer) and /dev/ttyUSB91 (table);
 # the stand-in opens the far ends. Mono gets a MONO_CONFIG that lets SerialPort.Open work on a pty.
+# GALVINIA_TTY_FOTOMETRO and GALVINIA_TTY_MESA choose other device names (exported to the command).
 # Usage: stubs/Devices/start.sh mono src/bin/Debug/net48/Galvinia.exe
 #        stubs/Devices/start.sh xvfb-run -a mono xunit.console.exe Tests.dll
 set -u
 here=$(cd "$(dirname "$0")" && pwd)
+export GALVINIA_TTY_FOTOMETRO=${GALVINIA_TTY_FOTOMETRO:-/dev/ttyUSB90}
+export GALVINIA_TTY_MESA=${GALVINIA_TTY_MESA:-/dev/ttyUSB91}
 exe=${DEVICES_EXE:-$here/bin/Debug/net48/Devices.exe}
 [ -f "$exe" ] || { echo "start.sh: $exe not built" >&2; exit 2; }
 [ $# -gt 0 ] || { echo "usage: $0 command [args...]" >&2; exit 2; }
@@ -16,7 +19,7 @@ pids=()
 cleanup() {
     for p in "${pids[@]}"; do kill "$p" 2>/dev/null; done
     for p in "${pids[@]}"; do wait "$p" 2>/dev/null; done
-    for l in /dev/ttyUSB90 /dev/ttyUSB91; do
+    for l in "$GALVINIA_TTY_FOTOMETRO" "$GALVINIA_TTY_MESA"; do
         [ -L "$l" ] && [ ! -e "$l" ] && rm -f "$l"
     done
     rm -rf "$tmp"
@@ -25,11 +28,11 @@ trap cleanup EXIT
 trap 'exit 130' INT TERM
 
 # Stale links from an earlier run are replaced.
-for l in /dev/ttyUSB90 /dev/ttyUSB91; do [ -L "$l" ] && rm -f "$l"; done
-socat pty,raw,echo=0,link=/dev/ttyUSB90 pty,raw,echo=0,link="$tmp/photometer" & pids+=($!)
-socat pty,raw,echo=0,link=/dev/ttyUSB91 pty,raw,echo=0,link="$tmp/table" & pids+=($!)
+for l in "$GALVINIA_TTY_FOTOMETRO" "$GALVINIA_TTY_MESA"; do [ -L "$l" ] && rm -f "$l"; done
+socat pty,raw,echo=0,link="$GALVINIA_TTY_FOTOMETRO" pty,raw,echo=0,link="$tmp/photometer" & pids+=($!)
+socat pty,raw,echo=0,link="$GALVINIA_TTY_MESA" pty,raw,echo=0,link="$tmp/table" & pids+=($!)
 for i in $(seq 50); do
-    [ -e /dev/ttyUSB90 ] && [ -e /dev/ttyUSB91 ] && [ -e "$tmp/photometer" ] && [ -e "$tmp/table" ] && break
+    [ -e "$GALVINIA_TTY_FOTOMETRO" ] && [ -e "$GALVINIA_TTY_MESA" ] && [ -e "$tmp/photometer" ] && [ -e "$tmp/table" ] && break
     sleep 0.1
 done
 

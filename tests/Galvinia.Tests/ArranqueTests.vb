@@ -5,8 +5,8 @@ Public Class ArranqueTests
         Ui.Ejecutar(Sub()
                         With Ui.Principal
                             Dim Activos = Galvinia.My.MySettings.Default.TestsActivos
-                            Assert.Contains("/dev/ttyUSB90", .cmbPuertosFotometro.Items.Cast(Of String))
-                            Assert.Contains("/dev/ttyUSB91", .cmbPuertosMesa.Items.Cast(Of String))
+                            Assert.Contains(Ui.PuertoFotometro, .cmbPuertosFotometro.Items.Cast(Of String))
+                            Assert.Contains(Ui.PuertoMesa, .cmbPuertosMesa.Items.Cast(Of String))
                             Assert.True(.pnlConexiones.Visible)
                             Assert.Equal(Activos <> 2, .sTabHorizontal.Visible)
                             Assert.Equal(Activos <> 1, .sTabVertical.Visible)

@@ -13,6 +13,8 @@ Public Module Ui
     Private Contexto As Control
     Public ReadOnly Respuestas As New Queue(Of Object)
     Public ReadOnly Mensajes As New List(Of String)
+    Public ReadOnly PuertoFotometro As String = Environment.GetEnvironmentVariable("GALVINIA_TTY_FOTOMETRO")
+    Public ReadOnly PuertoMesa As String = Environment.GetEnvironmentVariable("GALVINIA_TTY_MESA")
 
     Public ReadOnly Property Principal As Galvinia.frmMain
         Get
