@@ -37,22 +37,22 @@ Module ModPDFv2
     Dim mvarEranVisiblesLosTitulosEjes As Boolean = False
 
     ''' <summary>
+    ''' PDFsharp 6 takes images from a stream: the bitmap goes through a PNG in memory.
+    ''' </summary>
+    Private Function ImagenPDF(ByVal Imagen As Image) As XImage
+        Dim ms As New System.IO.MemoryStream
+        Imagen.Save(ms, System.Drawing.Imaging.ImageFormat.Png)
+        ms.Position = 0
+        Return XImage.FromStream(ms)
+    End Function
+
+    ''' <summary>
     ''' Writes the report to Nombre and opens it. IndFilaIn needs four entries. Entry 0 is the row
     ''' in dgvResultados and the series index in chartTest for page 1; entries 1 to 3 index
     ''' VectorDeTests_V1 to V3 for page 2. Page 1 also needs sTabHorizontal visible, and page 2
     ''' needs sTabVertical visible. Chart and panel properties changed for capture are set back
     ''' afterwards, some to saved values and some to fixed defaults such as border width 2.
     ''' </summary>
-    ''' <summary>
-    ''' PDFsharp 6 takes images from a stream: the bitmap goes through a PNG in memory.
-    ''' </summary>
-    Private Function ImagenPDF(ByVal Imagen As Image) As XImage
-        Dim ms As New IO.MemoryStream
-        Imagen.Save(ms, Imaging.ImageFormat.Png)
-        ms.Position = 0
-        Return XImage.FromStream(ms)
-    End Function
-
     Public Sub CrearPDF(Nombre As String, IndFilaIn() As Integer)
         ' Si IndFilaIn(0) = -1 --> No imprimimos el grafico principal.
         ' Si IndFilaIn(1) = -1 --> No imprimimos la grafica Vertical 1.
