@@ -472,6 +472,7 @@ Partial Public Class frmMain
         Try
             If Interruptor Then
                 Reproductor = New System.Media.SoundPlayer(MELODIA)
+                Reproductor.Load()
                 Reproductor.Play()
             ElseIf Reproductor IsNot Nothing Then
                 Reproductor.Stop()
