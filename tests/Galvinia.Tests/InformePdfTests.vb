@@ -1,0 +1,124 @@
+Imports PdfSharp.Pdf
+Imports PdfSharp.Pdf.Content
+Imports PdfSharp.Pdf.Content.Objects
+
+Public Class InformePdfTests
+    ''' <summary>
+    ''' A short test of the current tab at full speed. A vertical test takes offset * 360 / Puntos
+    ''' readings, so 72 gives 6 readings 5° apart.
+    ''' </summary>
+    Private Sub Ensayar(ByVal Puntos As Integer, Optional ByVal Vueltas As Integer = 1)
+        Dim Filas = Ui.Leer(Function() Ui.Principal.dgvResultados.Rows.Count)
+        Ui.Respuestas.Enqueue(DialogResult.Yes)
+        Ui.Ejecutar(Sub()
+                        With Ui.Principal
+                            .rbnNumPuntos.Checked = True
+                            .nudNumVueltasXtest.Value = Vueltas
+                            .nudNumPasosTest.Value = Puntos
+                            .sldVelocidad.Value = .sldVelocidad.Maximum
+                            .btnEjecutarTest.PerformClick()
+                        End With
+                    End Sub)
+        Ui.Esperar(Function() Ui.Principal.dgvResultados.Rows.Count > Filas AndAlso Ui.Principal.btnEjecutarTest.Enabled, 180)
+    End Sub
+
+    ''' <summary>
+    ''' The PDF button (or a save menu item) with a file name for its save dialog; gives back the
+    ''' messages shown.
+    ''' </summary>
+    Private Function HacerPdf(ByVal Nombre As String, Optional ByVal Menu As Func(Of ToolStripItem) = Nothing) As String
+        Ui.Mensajes.Clear()
+        Ui.Respuestas.Enqueue(Nombre)
+        Ui.Ejecutar(Sub()
+                        If Menu Is Nothing Then Ui.Principal.btnHacerPDFSerieActiva.PerformClick() Else Menu().PerformClick()
+                    End Sub)
+        Ui.Respuestas.Clear()
+        Return String.Join("|", Ui.Mensajes)
+    End Function
+
+    ''' <summary>The text of each page, after checking that every page is A4 landscape.</summary>
+    Private Shared Function Paginas(ByVal Nombre As String) As String()
+        Using Doc = PdfSharp.Pdf.IO.PdfReader.Open(Nombre, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+            For Each Pagina As PdfPage In Doc.Pages
+                Assert.Equal({842, 595}, {CInt(Pagina.Width.Point), CInt(Pagina.Height.Point)})
+            Next
+            Return Doc.Pages.Cast(Of PdfPage).Select(AddressOf Texto).ToArray()
+        End Using
+    End Function
+
+    Private Shared Function Texto(ByVal Pagina As PdfPage) As String
+        Dim sb As New Text.StringBuilder
+        Dim Recorrer As Action(Of CObject) = Nothing
+        Recorrer = Sub(o)
+                       If TypeOf o Is CString Then sb.Append(CType(o, CString).Value).Append(" "c)
+                       If TypeOf o Is CSequence Then CType(o, CSequence).ToList().ForEach(Recorrer)
+                       If TypeOf o Is COperator Then CType(o, COperator).Operands.ToList().ForEach(Recorrer)
+                   End Sub
+        Recorrer(ContentReader.ReadContent(Pagina))
+        Return sb.ToString()
+    End Function
+
+    <Fact>
+    Public Sub PdfDeSerieHorizontalYVertical()
+        Ui.Arrancar()
+        Mesa.ConectarBanco()
+        Ui.Ejecutar(Sub() Ui.Principal.mnuTestHor_Vert.PerformClick())
+        Ensayar(4)
+        Ui.Ejecutar(Sub()
+                        Ui.Principal.SuperTabControl1.SelectedTab = Ui.Principal.sTabVertical
+                        Ui.Principal.rbtnTestVert_1.Checked = True
+                    End Sub)
+        Ensayar(72)
+        Dim Carpeta = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Dim Maximo As String = Nothing
+        Ui.Ejecutar(Sub()
+                        With Ui.Principal
+                            .txtTituloPDF.Text = "Informe de la linterna"
+                            .txtObservaciones.Text = "Sin incidencias"
+                            .txtModelo.Text = "LX-7"
+                            Maximo = CStr(.dgvResultados.Item("cMax", 0).Value)
+                        End With
+                    End Sub)
+        Assert.Equal("", HacerPdf(Path.Combine(Carpeta, "boton.pdf")))
+        Dim Boton = Paginas(Path.Combine(Carpeta, "boton.pdf"))
+        Assert.Equal(2, Boton.Length)
+        For Each t In {"Informe de la linterna", "Informe de resultados", "LX-7", " " & Maximo, "Sin incidencias", "Pag. 1/2"}
+            Assert.Contains(t, Boton(0))
+        Next
+        For Each t In {"Informe de la linterna", "Test Vertical", "Resultados Inicio", "Divergencia:", "Resultados Colorimetría:", "Pag. 2/2"}
+            Assert.Contains(t, Boton(1))
+        Next
+        ' The saves of J34 write the same report: of all tests, or of the checked curve of the tab shown.
+        Assert.Equal("Datos guardados con éxito.", HacerPdf(Path.Combine(Carpeta, "todos"), Function() Ui.Principal.GuardarResultadosTodosToolStripMenuItem))
+        Assert.Equal(2, Paginas(Path.Combine(Carpeta, "todos.pdf")).Length)
+        Assert.Equal("Datos guardados con éxito.", HacerPdf(Path.Combine(Carpeta, "uno"), Function() Ui.Principal.GuardarResultadosToolStripMenuItem))
+        Dim Vertical = Paginas(Path.Combine(Carpeta, "uno.pdf"))
+        Assert.Equal(1, Vertical.Length)
+        Assert.Contains("Divergencia:", Vertical(0))
+        Assert.Contains("LX-7", Vertical(0))
+        Directory.Delete(Carpeta, True)
+    End Sub
+
+    ''' <summary>
+    ''' The PDF needs exactly one checked curve per test shown; an empty vertical test is allowed,
+    ''' but not an empty report. No file dialog opens in these cases.
+    ''' </summary>
+    <Fact>
+    Public Sub PdfRechazaVariasCurvasONinguna()
+        Ui.Arrancar()
+        Mesa.ConectarBanco()
+        Ui.Ejecutar(Sub() Ui.Principal.mnuTestVertical.PerformClick())
+        Ensayar(72, 2)
+        Dim Nombre = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
+        Assert.StartsWith("No se puede realizar el PDF. Hay varias gráficas visibles en los Tests:  Vert. 0", HacerPdf(Nombre))
+        Ui.Ejecutar(Sub()
+                        For Each Fila As DataGridViewRow In Ui.Principal.dgvResultados.Rows
+                            Fila.Cells("cVer").Value = False
+                        Next
+                    End Sub)
+        Assert.StartsWith("No se puede generar el PDF porque no hay nada ninguna serie seleccionada", HacerPdf(Nombre))
+        Ui.Ejecutar(Sub() Ui.Principal.mnuTestHor_Vert.PerformClick())
+        Assert.Equal("No se puede realizar el PDF. No hay ninguna gráfica visible en los Tests: Horz.", HacerPdf(Nombre))
+        Assert.False(File.Exists(Nombre))
+    End Sub
+End Class
