@@ -5,7 +5,7 @@ Imports PdfSharp.Pdf.Content.Objects
 Public Class InformePdfTests
     ''' <summary>
     ''' A short test of the current tab at full speed. A vertical test takes offset * 360 / Puntos
-    ''' readings, so 72 gives 6 readings 5° apart.
+    ''' readings, so 72 gives 6 readings 5° apart over an offset of 1.
     ''' </summary>
     Private Sub Ensayar(ByVal Puntos As Integer, Optional ByVal Vueltas As Integer = 1)
         Dim Filas = Ui.Leer(Function() Ui.Principal.dgvResultados.Rows.Count)
@@ -15,6 +15,7 @@ Public Class InformePdfTests
                             .rbnNumPuntos.Checked = True
                             .nudNumVueltasXtest.Value = Vueltas
                             .nudNumPasosTest.Value = Puntos
+                            .nudTestVert1_Offset.Value = 1
                             .sldVelocidad.Value = .sldVelocidad.Maximum
                             .btnEjecutarTest.PerformClick()
                         End With
@@ -28,6 +29,7 @@ Public Class InformePdfTests
     ''' </summary>
     Private Function HacerPdf(ByVal Nombre As String, Optional ByVal Menu As Func(Of ToolStripItem) = Nothing) As String
         Ui.Mensajes.Clear()
+        Ui.Respuestas.Clear()
         Ui.Respuestas.Enqueue(Nombre)
         Ui.Ejecutar(Sub()
                         If Menu Is Nothing Then Ui.Principal.btnHacerPDFSerieActiva.PerformClick() Else Menu().PerformClick()
@@ -67,6 +69,7 @@ Public Class InformePdfTests
         Ui.Ejecutar(Sub()
                         Ui.Principal.SuperTabControl1.SelectedTab = Ui.Principal.sTabVertical
                         Ui.Principal.rbtnTestVert_1.Checked = True
+                        Ui.Principal.nudAng_1.Value = 0
                     End Sub)
         Ensayar(72)
         Dim Carpeta = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
@@ -107,7 +110,11 @@ Public Class InformePdfTests
     Public Sub PdfRechazaVariasCurvasONinguna()
         Ui.Arrancar()
         Mesa.ConectarBanco()
-        Ui.Ejecutar(Sub() Ui.Principal.mnuTestVertical.PerformClick())
+        Ui.Ejecutar(Sub()
+                        Ui.Principal.mnuTestVertical.PerformClick()
+                        Ui.Principal.rbtnTestVert_1.Checked = True
+                        Ui.Principal.nudAng_1.Value = 0
+                    End Sub)
         Ensayar(72, 2)
         Dim Nombre = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
         Assert.StartsWith("No se puede realizar el PDF. Hay varias gráficas visibles en los Tests:  Vert. 0", HacerPdf(Nombre))
