@@ -199,10 +199,10 @@ ErrHandler:
             If Not frmMain.ComMotor.IsOpen Then
                 Return False
             End If
-            ' Both buffers are emptied before writing so that the next read holds only the answer
-            ' to this frame. This also drops any late reply to the previous command.
+            ' The input buffer is emptied before writing so that the next read holds only the
+            ' answer to this frame. This also drops any late reply to the previous command. (The
+            ' output buffer is left alone: emptying it drops a previous command not yet sent.)
             frmMain.ComMotor.DiscardInBuffer()
-            frmMain.ComMotor.DiscardOutBuffer()
 
             frmMain.ComMotor.WriteTimeout = 800
             ' Añade CR LF de control

@@ -12,6 +12,12 @@ Namespace DevComponents.DotNetBar
         Private ReadOnly _subItems As New SubItemsCollection(Nothing)
         Private _arrowPressed As Boolean
 
+        ' Text colour of its own, as the colour table gives it: a grey parent (the tab control)
+        ' would make enabled buttons look disabled.
+        Public Sub New()
+            ForeColor = SystemColors.ControlText
+        End Sub
+
         Public Property ColorTable As eButtonColor
         Public Property Style As eDotNetBarStyle
         Public Property SplitButton As Boolean

@@ -314,7 +314,7 @@ Public Class DispositivosTests
                     End Sub)
     End Sub
 
-    ' The table's state words: bits of TRJSTAT, STATUS and STAT while moving and at rest.
+    ' The table's state words: bits of TRJSTAT, STATUS, STAT and STATIO while moving and at rest.
     <Fact>
     Public Sub EstadoDeLaMesaSaleDeSusBits()
         Banco()
@@ -334,6 +334,12 @@ Public Class DispositivosTests
                         Assert.Equal(Estado_SINO.NO, S310_ESTADO.Sw_enable)
                         Assert.Equal(Estado_Activo.Desactivado, EstadosIO.ENABLE)
                         Assert.Equal("1234", LimpiarRespuesta("-->PFB" & vbCrLf & "1234" & vbCrLf, "PFB"))
+                        ' Commands sent back to back all arrive: a send drops no earlier command.
+                        For i = 1 To 20
+                            EnviarTramaStr(If(i Mod 2 = 0, "DIS", "EN"))
+                            S310_ActualizarEstadoIO()
+                            Assert.Equal(If(i Mod 2 = 0, Estado_Activo.Desactivado, Estado_Activo.Activado), EstadosIO.ENABLE)
+                        Next
                     End Sub)
     End Sub
 
