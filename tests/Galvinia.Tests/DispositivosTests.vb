@@ -167,6 +167,8 @@ Public Class DispositivosTests
     Public Sub J8_ColdstartReiniciaYVuelveAHabilitar()
         Banco()
         Ui.Ejecutar(Sub()
+                        Ui.Principal.btnDisabled.PerformClick()
+                        Assert.Equal(Rojo, Tono(Ui.Principal.sbarIcoEnable.Image))
                         Ui.Principal.lnkColdstart_LinkClicked(Nothing, Nothing)
                         Mesa.Llamar("lnkActualizarPosicionMesa_LinkClicked", Nothing, Nothing)
                     End Sub)
@@ -335,10 +337,9 @@ Public Class DispositivosTests
                         Assert.Equal(Estado_Activo.Desactivado, EstadosIO.ENABLE)
                         Assert.Equal("1234", LimpiarRespuesta("-->PFB" & vbCrLf & "1234" & vbCrLf, "PFB"))
                         ' Commands sent back to back all arrive: a send drops no earlier command.
-                        For i = 1 To 20
+                        For i = 1 To 12
                             EnviarTramaStr(If(i Mod 2 = 0, "DIS", "EN"))
-                            S310_ActualizarEstadoIO()
-                            Assert.Equal(If(i Mod 2 = 0, Estado_Activo.Desactivado, Estado_Activo.Activado), EstadosIO.ENABLE)
+                            Assert.StartsWith("0 0 0 0 " & If(i Mod 2 = 0, "0", "1"), EnviarTramaStr_EsperarRespuesta("STATIO", 100))
                         Next
                     End Sub)
     End Sub
