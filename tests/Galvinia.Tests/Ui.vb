@@ -11,6 +11,7 @@ Imports System.Threading
 ''' </summary>
 Public Module Ui
     Private Contexto As Control
+    Private Anterior As Galvinia.frmMain
     Public ReadOnly Respuestas As New Queue(Of Object)
     Public ReadOnly Mensajes As New List(Of String)
     Public ReadOnly PuertoFotometro As String = Environment.GetEnvironmentVariable("GALVINIA_TTY_FOTOMETRO")
@@ -25,7 +26,12 @@ Public Module Ui
     ''' <summary>A fresh start of the main form, as the program's start makes it.</summary>
     Public Sub Arrancar()
         Ejecutar(Sub()
+                     If Anterior IsNot Nothing Then
+                         If Anterior.ComFotometro.IsOpen Then Anterior.ComFotometro.Close()
+                         If Anterior.ComMotor.IsOpen Then Anterior.ComMotor.Close()
+                     End If
                      Galvinia.My.MyProject.Forms.frmMain = Nothing
+                     Anterior = Principal
                      Principal.Show()
                  End Sub)
     End Sub
