@@ -613,7 +613,7 @@ Public Class clsSerieTest
             IndMax = Array.IndexOf(MedidasIluminancia, MedidasIluminancia.Max)
 
             'Buscamos el valor inferior más cercano a la mitad de intensidad.
-            IndIni = MedidasAngulos.Length - 1
+            IndIni = MedidasIluminancia.Length
 
             MedidasLin = New System.Drawing.PointF
             Medidas0 = New System.Drawing.PointF
@@ -641,7 +641,7 @@ Public Class clsSerieTest
             Next
 
             'Calculo el punto mediante interpolacion.
-            If IndIni < MedidasIluminancia.Length - 1 Then
+            If IndIni < MedidasIluminancia.Length Then
                 MedidasLin.X = MedidasAngulos(IndIni - 1)
                 MedidasLin.Y = MedidasIluminancia(IndIni - 1)
                 If mvarNumTestVertical > 0 Then

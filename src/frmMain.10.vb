@@ -500,11 +500,10 @@ Partial Public Class frmMain
                 If ModPrincipal.mvarTipoTest = "Horz." Then
                     mvarNumDatosXTest = nudNumPasosTest.Value
                 Else
-                    ' Vertical point-count example: with 72 points the factor is 5, and an offset
-                    ' of 90 gives 450 readings. The step itself still comes from nudIntervaloPaso,
-                    ' not from the point count.
+                    ' Vertical point-count example: with 72 points the factor (step) is 5, and an
+                    ' offset of 90 gives 18 readings.
                     mvarFactorIncrementoPaso = 360 / nudNumPasosTest.Value
-                    mvarNumDatosXTest = (mvarAnguloOffset * mvarFactorIncrementoPaso)
+                    mvarNumDatosXTest = (mvarAnguloOffset / mvarFactorIncrementoPaso)
                 End If
                 mvarIncrementoPaso = nudIntervaloPaso.Value
             End If

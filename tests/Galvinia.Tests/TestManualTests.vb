@@ -1,0 +1,37 @@
+Public Class TestManualTests
+    <Fact>
+    Public Sub TestManualTomaLasPosicionesQueEnviaLaMesa()
+        Ensayo.Preparar(Manual:=True)
+        ' Mono's SerialPort never raises DataReceived: a thread raises it, as .NET does, while bytes wait.
+        Dim Forma = Ui.Leer(Function() Ui.Principal)
+        Dim Recibir = GetType(Galvinia.frmMain).GetMethod("ComMotor_DataReceived", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim Hilo As New Threading.Thread(Sub()
+                                             Try
+                                                 Do
+                                                     If Forma.ComMotor.BytesToRead > 0 Then Recibir.Invoke(Forma, {Forma.ComMotor, Nothing})
+                                                     Threading.Thread.Sleep(20)
+                                                 Loop
+                                             Catch
+                                             End Try
+                                         End Sub) With {.IsBackground = True}
+        Hilo.Start()
+        Try
+            Ensayo.Ejecutar(PararCon:="6")
+            Ui.Ejecutar(Sub()
+                        With Ui.Principal
+                            Dim Serie = Galvinia.frmMain.VectorDeTests(0)
+                            ' Stopped at the 6th reading (or the 7th). Readings are kept one per pushed angle (the
+                            ' stand-in turns by itself at 10 deg/s), and the analysis drops the last one.
+                            Assert.InRange(Serie.NumPuntosSerie(), 5, 6)
+                            Assert.Equal(1, .dgvResultados.Rows.Count)
+                            Assert.Equal(Serie.NumPuntosSerie(), .dgvResultados("cNumPtos", 0).Value)
+                            Assert.Equal({"Serie 0"}, .chartTest.Series.Select(Function(s) s.Name).Take(1))
+                            Assert.Equal({"Test finalizado"}, Ui.Mensajes)
+                        End With
+                    End Sub)
+        Finally
+            ' As the program's closing does: the stand-in stops turning by itself for the next tests.
+            Ui.Ejecutar(Sub() Galvinia.mod_S310.EnviarTramaStr_EsperarRespuesta("LOG OFF", 100))
+        End Try
+    End Sub
+End Class
