@@ -89,7 +89,7 @@ Public Class TestHorizontalTests
     End Sub
 
     <Fact>
-    Public Sub PasoConfiguradoYDeslizadoresDanAngulosYRpm()
+    Public Sub PasoConfiguradoYDeslizadoresDanAngulosYRpmEnMovimientoAbsoluto()
         Ensayo.Preparar()
         Ui.Ejecutar(Sub()
                         With Ui.Principal
@@ -104,6 +104,7 @@ Public Class TestHorizontalTests
                             Assert.Equal({1D, 360D}, {.nudIntervaloPaso.Value, CDec(.nudNumPasosTest.Value)})
                             .rbnPasoConfig.Checked = True
                             .nudIntervaloPaso.Value = 120
+                            .rbnMovimientoAbsoluto.Checked = True
                             Assert.Equal(3, .nudNumPasosTest.Value)
                             .sldSegundosRampas.Value = 1500
                             Assert.StartsWith("1500 ms. (1", .lblSegRampa.Text)

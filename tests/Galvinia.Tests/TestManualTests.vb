@@ -5,9 +5,10 @@ Public Class TestManualTests
         ' Mono's SerialPort never raises DataReceived: a thread raises it, as .NET does, while bytes wait.
         Dim Forma = Ui.Leer(Function() Ui.Principal)
         Dim Recibir = GetType(Galvinia.frmMain).GetMethod("ComMotor_DataReceived", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim Activo = True
         Dim Hilo As New Threading.Thread(Sub()
                                              Try
-                                                 Do
+                                                 Do While Activo
                                                      If Forma.ComMotor.BytesToRead > 0 Then Recibir.Invoke(Forma, {Forma.ComMotor, Nothing})
                                                      Threading.Thread.Sleep(20)
                                                  Loop
@@ -30,6 +31,8 @@ Public Class TestManualTests
                         End With
                     End Sub)
         Finally
+            Activo = False
+            Hilo.Join()
             ' As the program's closing does: the stand-in stops turning by itself for the next tests.
             Ui.Ejecutar(Sub() Galvinia.mod_S310.EnviarTramaStr_EsperarRespuesta("LOG OFF", 100))
         End Try
