@@ -2,20 +2,10 @@ Imports System.Reflection
 
 ''' <summary>A fresh start with the bench connected, the test data filled, the fastest table speed, one turn.</summary>
 Public Module Ensayo
-    ''' <summary>Ui.Arrancar with the shared series and the module's test state of a fresh process.</summary>
-    Public Sub Arrancar()
+    Public Sub Preparar(Optional ByVal Manual As Boolean = False)
         Ui.Respuestas.Clear()
         Ui.Mensajes.Clear()
-        Galvinia.frmMain.VectorDeTests = Nothing : Galvinia.frmMain.VectorDeTests_H0 = Nothing
-        Galvinia.frmMain.VectorDeTests_V1 = Nothing : Galvinia.frmMain.VectorDeTests_V2 = Nothing : Galvinia.frmMain.VectorDeTests_V3 = Nothing
-        Galvinia.mvarTipoTest = Nothing
-        Galvinia.mvarNumTestVertical = 0
-        Galvinia.mvarUltimoTestVerticalSeleccionado = -1
         Ui.Arrancar()
-    End Sub
-
-    Public Sub Preparar(Optional ByVal Manual As Boolean = False)
-        Arrancar()
         Mesa.ConectarBanco(Manual)
         Ui.Ejecutar(Sub()
                         With Ui.Principal

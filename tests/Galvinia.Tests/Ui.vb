@@ -24,6 +24,12 @@ Public Module Ui
 
     ''' <summary>A fresh start of the main form, as the program's start makes it.</summary>
     Public Sub Arrancar()
+        ' As in a fresh process: no series or test state left in shared fields by earlier tests.
+        Galvinia.frmMain.VectorDeTests = Nothing : Galvinia.frmMain.VectorDeTests_H0 = Nothing
+        Galvinia.frmMain.VectorDeTests_V1 = Nothing : Galvinia.frmMain.VectorDeTests_V2 = Nothing : Galvinia.frmMain.VectorDeTests_V3 = Nothing
+        Galvinia.mvarTipoTest = Nothing
+        Galvinia.mvarNumTestVertical = 0
+        Galvinia.mvarUltimoTestVerticalSeleccionado = -1
         Ejecutar(Sub()
                      Galvinia.My.MyProject.Forms.frmMain = Nothing
                      Principal.Show()
