@@ -79,7 +79,7 @@ Public Class TestHorizontalTests
     End Sub
 
     <Fact>
-    Public Sub PasoConfiguradoYDeslizadoresDanAngulosYRpmEnMovimientoAbsoluto()
+    Public Sub PasoConfiguradoYDeslizadoresDanAngulosYRpmEnAbsolutoYCartesiana()
         Ensayo.Preparar()
         Ui.Ejecutar(Sub()
                         With Ui.Principal
@@ -95,6 +95,7 @@ Public Class TestHorizontalTests
                             .rbnPasoConfig.Checked = True
                             .nudIntervaloPaso.Value = 120
                             .rbnMovimientoAbsoluto.Checked = True
+                            .rbtnVisual_Cartesiana.Checked = True
                             Assert.Equal(3, .nudNumPasosTest.Value)
                             .sldSegundosRampas.Value = 1500
                             Assert.StartsWith("1500 ms. (1", .lblSegRampa.Text)
@@ -106,6 +107,8 @@ Public Class TestHorizontalTests
         Ui.Ejecutar(Sub()
                         With Ui.Principal
                             Assert.Equal({0R, 120R, 240R, 0R}, Galvinia.frmMain.VectorDeTests(0).MedidasAngulos.Take(4).Select(Function(a) Math.Round(a, 1)).ToArray())
+                            ' Cartesian: the curve is closed at 360 with the first reading.
+                            Assert.Equal({0R, 120R, 240R, 0R, 360R}, Ensayo.Angulos(.chartTest.Series(0)))
                             Assert.Equal(4, .dgvResultados("cNumPtos", 0).Value)
                             Assert.Equal(2.0R, CDbl(.dgvResultados("cRPM", 0).Value))
                         End With
