@@ -11,6 +11,7 @@ Imports System.Threading
 ''' </summary>
 Public Module Ui
     Private Contexto As Control
+    Private Anterior As Galvinia.frmMain
     Public ReadOnly Respuestas As New Queue(Of Object)
     Public ReadOnly Mensajes As New List(Of String)
     Public ReadOnly PuertoFotometro As String = Environment.GetEnvironmentVariable("GALVINIA_TTY_FOTOMETRO")
@@ -24,8 +25,19 @@ Public Module Ui
 
     ''' <summary>A fresh start of the main form, as the program's start makes it.</summary>
     Public Sub Arrancar()
+        ' As in a fresh process: no series or test state left in shared fields by earlier tests.
+        Galvinia.frmMain.VectorDeTests = Nothing : Galvinia.frmMain.VectorDeTests_H0 = Nothing
+        Galvinia.frmMain.VectorDeTests_V1 = Nothing : Galvinia.frmMain.VectorDeTests_V2 = Nothing : Galvinia.frmMain.VectorDeTests_V3 = Nothing
+        Galvinia.mvarTipoTest = Nothing
+        Galvinia.mvarNumTestVertical = 0
+        Galvinia.mvarUltimoTestVerticalSeleccionado = -1
         Ejecutar(Sub()
+                     If Anterior IsNot Nothing Then
+                         If Anterior.ComFotometro.IsOpen Then Anterior.ComFotometro.Close()
+                         If Anterior.ComMotor.IsOpen Then Anterior.ComMotor.Close()
+                     End If
                      Galvinia.My.MyProject.Forms.frmMain = Nothing
+                     Anterior = Principal
                      Principal.Show()
                  End Sub)
     End Sub
