@@ -121,8 +121,6 @@ Module ModPDFv2
                 Dim gfxHor As XGraphics = XGraphics.FromPdfPage(PDFPage1)
 
                 'Cambio las dimensiones del gráfico temporalmente.
-                ' Undocked for the capture: a docked chart keeps its parent's size.
-                frmMain.chartTest.Dock = DockStyle.None
                 frmMain.chartTest.Height = 600
                 ' 600 x 834 (600 * 1.39), so the capture has the same size whatever the window
                 ' size. Both are set back after the capture.
@@ -178,7 +176,6 @@ Module ModPDFv2
                 'Retorno al valor original el tamaño del chart.
                 frmMain.chartTest.Height = AltoOriginalGrafico
                 frmMain.chartTest.Width = AnchoOriginalGrafico
-                frmMain.chartTest.Dock = DockStyle.Fill
                 ' The series index is the grid row index, so chartTest must hold at least IndFila
                 ' + 1 series. An index out of range goes to the Catch handler.
                 frmMain.chartTest.Series(IndFila).IsVisibleInLegend = True
@@ -880,7 +877,6 @@ Module ModPDFv2
                 ' Restores the size saved before the Try. The inner Try swallows any further error
                 ' so the message below is always shown.
                 frmMain.chartTest.Width = AnchoOriginalGrafico
-                frmMain.chartTest.Dock = DockStyle.Fill
                 If frmMain.chartTest.Series.Count > 0 Then
                     If (IndFilaIn(0) > -1) Then
                         frmMain.chartTest.Series(IndFilaIn(0)).IsVisibleInLegend = True

@@ -4,22 +4,24 @@ Imports PdfSharp.Pdf.Content.Objects
 
 Public Class InformePdfTests
     ''' <summary>
-    ''' A short test of the current tab at full speed. A vertical test takes offset * 360 / Puntos
-    ''' readings, so 72 gives 6 readings 5° apart over an offset of 1.
+    ''' A short test of the current tab (Ensayo.Preparar has set it up). A vertical test reads every
+    ''' 360 / 36 = 10° over its offset: 340 to 380 gives 5 readings around the lamp's peak at 0.
     ''' </summary>
-    Private Sub Ensayar(ByVal Puntos As Integer, Optional ByVal Vueltas As Integer = 1)
+    Private Sub Ensayar(ByVal Puntos As Integer, Optional ByVal Vueltas As Integer = 1, Optional ByVal Vertical As Boolean = False)
         Dim Filas = Ui.Leer(Function() Ui.Principal.dgvResultados.Rows.Count)
-        Ui.Respuestas.Enqueue(DialogResult.Yes)
         Ui.Ejecutar(Sub()
                         With Ui.Principal
-                            .rbnNumPuntos.Checked = True
                             .nudNumVueltasXtest.Value = Vueltas
                             .nudNumPasosTest.Value = Puntos
-                            .nudTestVert1_Offset.Value = 1
-                            .sldVelocidad.Value = .sldVelocidad.Maximum
-                            .btnEjecutarTest.PerformClick()
+                            If Vertical Then
+                                .SuperTabControl1.SelectedTab = .sTabVertical
+                                .rbtnTestVert_1.Checked = True
+                                .nudAng_1.Value = 340
+                                .nudTestVert1_Offset.Value = 40
+                            End If
                         End With
                     End Sub)
+        Ensayo.Ejecutar()
         Ui.Esperar(Function() Ui.Principal.dgvResultados.Rows.Count > Filas AndAlso Ui.Principal.btnEjecutarTest.Enabled, 180)
     End Sub
 
@@ -62,16 +64,10 @@ Public Class InformePdfTests
 
     <Fact>
     Public Sub PdfDeSerieHorizontalYVertical()
-        Ui.Arrancar()
-        Mesa.ConectarBanco()
+        Ensayo.Preparar()
         Ui.Ejecutar(Sub() Ui.Principal.mnuTestHor_Vert.PerformClick())
         Ensayar(4)
-        Ui.Ejecutar(Sub()
-                        Ui.Principal.SuperTabControl1.SelectedTab = Ui.Principal.sTabVertical
-                        Ui.Principal.rbtnTestVert_1.Checked = True
-                        Ui.Principal.nudAng_1.Value = 0
-                    End Sub)
-        Ensayar(72)
+        Ensayar(36, 1, True)
         Dim Carpeta = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
         Dim Maximo As String = Nothing
         Ui.Ejecutar(Sub()
@@ -108,16 +104,11 @@ Public Class InformePdfTests
     ''' </summary>
     <Fact>
     Public Sub PdfRechazaVariasCurvasONinguna()
-        Ui.Arrancar()
-        Mesa.ConectarBanco()
-        Ui.Ejecutar(Sub()
-                        Ui.Principal.mnuTestVertical.PerformClick()
-                        Ui.Principal.rbtnTestVert_1.Checked = True
-                        Ui.Principal.nudAng_1.Value = 0
-                    End Sub)
-        Ensayar(72, 2)
+        Ensayo.Preparar()
+        Ui.Ejecutar(Sub() Ui.Principal.mnuTestVertical.PerformClick())
+        Ensayar(36, 2, True)
         Dim Nombre = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
-        Assert.StartsWith("No se puede realizar el PDF. Hay varias gráficas visibles en los Tests:  Vert. 0", HacerPdf(Nombre))
+        Assert.StartsWith("No se puede realizar el PDF. Hay varias gráficas visibles en los Tests:  Vert. 340", HacerPdf(Nombre))
         Ui.Ejecutar(Sub()
                         For Each Fila As DataGridViewRow In Ui.Principal.dgvResultados.Rows
                             Fila.Cells("cVer").Value = False
