@@ -494,6 +494,9 @@ Partial Public Class frmMain
                     Exit Sub
                 End If
 
+                ' Names are cut to 20 characters before the duplicate check, so the cut name
+                ' stays unique. Example: a 25 character name keeps only its first 20.
+                NuevoNombreSerie = Mid(NuevoNombreSerie, 1, 20)
                 'PRIMERO CONTROLAR SI EL NOMBRE NUEVO YA LO TIENE ALGUNA OTRA SERIE EN ESTA GRAFICA
                 For i As Integer = 0 To Chart_Actual.Series.Count - 1
                     ' The series being renamed is skipped so it does not clash with its own old
@@ -506,9 +509,6 @@ Partial Public Class frmMain
                     End If
                 Next
 
-                ' Names are cut to 20 characters after the duplicate check. Example: a 25
-                ' character name keeps only its first 20.
-                NuevoNombreSerie = Mid(NuevoNombreSerie, 1, 20)
                 dgvResultados.Item("cNombre", PosicionFila).Value = NuevoNombreSerie
                 Chart_Actual.Series.Item(PosicionFilaEnGrafica).Name = NuevoNombreSerie
 

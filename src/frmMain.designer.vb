@@ -1321,7 +1321,7 @@ Partial Class frmMain
         Me.dgvResultados.DefaultCellStyle = DataGridViewCellStyle26
         Me.dgvResultados.MultiSelect = False
         Me.dgvResultados.Name = "dgvResultados"
-        Me.dgvResultados.ReadOnly = True
+        Me.dgvResultados.ReadOnly = False
         DataGridViewCellStyle27.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         DataGridViewCellStyle27.BackColor = System.Drawing.SystemColors.Control
         DataGridViewCellStyle27.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1344,7 +1344,7 @@ Partial Class frmMain
         '
         resources.ApplyResources(Me.cVer, "cVer")
         Me.cVer.Name = "cVer"
-        Me.cVer.ReadOnly = True
+        Me.cVer.ReadOnly = False
         '
         'cNombre
         '
@@ -1352,7 +1352,7 @@ Partial Class frmMain
         Me.cNombre.DefaultCellStyle = DataGridViewCellStyle28
         resources.ApplyResources(Me.cNombre, "cNombre")
         Me.cNombre.Name = "cNombre"
-        Me.cNombre.ReadOnly = True
+        Me.cNombre.ReadOnly = False
         Me.cNombre.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         '
         'cNumPtos
