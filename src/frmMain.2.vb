@@ -550,6 +550,12 @@ Partial Public Class frmMain
 
     End Sub
 
+    ' Mono's check box cell does not mark the current cell dirty, so a click on cVer is committed
+    ' here and shows or hides the series at once.
+    Private Sub dgvResultados_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvResultados.CellContentClick
+        If e.ColumnIndex = dgvResultados.Columns("cVer").Index Then dgvResultados.CommitEdit(DataGridViewDataErrorContexts.Commit)
+    End Sub
+
     Private Sub dgvResultados_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles dgvResultados.CellValidating
 
         Try
