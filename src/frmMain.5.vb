@@ -13,7 +13,7 @@ Partial Public Class frmMain
         Try
             If Not IsNothing(VectorDeTests) Then
                 ' Confirmation is asked only when at least one series is loaded.
-                If Not IsNothing(VectorDeTests(0)) Then
+                If VectorDeTests.Length > 0 AndAlso Not IsNothing(VectorDeTests(0)) Then
                     ' Confirmación!
                     If MsgBox("Se van a eliminar los datos actuales. ¿Desea continuar?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                         Exit Sub
