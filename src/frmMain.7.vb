@@ -225,8 +225,9 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' ByRef lets this replace the caller's array. If the source is Nothing or empty (its last
-    ''' curve deleted), or its first element is Nothing, the destination becomes Nothing. Otherwise every slot is a new clsSerieTest
-    ''' filled by DesdeTest(i).Copiar, so a non-empty destination never holds a Nothing element 0.
+    ''' curve deleted), or its first element is Nothing, the destination becomes Nothing. Otherwise
+    ''' every slot is a new clsSerieTest filled by DesdeTest(i).Copiar, so a non-empty destination
+    ''' never holds a Nothing element 0.
     ''' </summary>
     Private Sub Realizar_Copia_Test(ByVal DesdeTest() As clsSerieTest, ByRef HastaTest() As clsSerieTest)
         Try
