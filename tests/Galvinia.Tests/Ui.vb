@@ -17,6 +17,7 @@ Public Module Ui
     Public ReadOnly PuertoFotometro As String = Environment.GetEnvironmentVariable("GALVINIA_TTY_FOTOMETRO")
     Public ReadOnly PuertoMesa As String = Environment.GetEnvironmentVariable("GALVINIA_TTY_MESA")
 
+    ''' <summary>The program's main form; read it on the UI thread only (inside Ejecutar or Leer).</summary>
     Public ReadOnly Property Principal As Galvinia.frmMain
         Get
             Return Galvinia.My.MyProject.Forms.frmMain
