@@ -45,6 +45,8 @@ Public Module Ui
 
     Private Sub Iniciar()
         If Contexto IsNot Nothing Then Return
+        ' Mono's file dialogs open on the desktop folder and stop on a message box where it is missing.
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
         Dim Listo As New ManualResetEvent(False)
         Dim Hilo As New Thread(Sub()
                                    Contexto = New Control
