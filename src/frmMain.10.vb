@@ -472,6 +472,7 @@ Partial Public Class frmMain
                 ' the test with its general message.
                 mvarAnguloFinal = ModPrincipal.mvarVectorAngulosTestVertical(ModPrincipal.mvarNumTestVertical - 1)
             End If
+            Dim mvarAnguloInicioTest As Decimal = mvarSoloParaRegistrarAnguloTeorico
 
 
             'ID B Calculamos el vector de medidas ( número de datos y la posicion absoluta donde buscar)
@@ -530,6 +531,9 @@ Partial Public Class frmMain
             For mvarVueltaActual = 0 To nudNumVueltasXtest.Value - 1
 
                 lblProgresoTest.Text = "Posicionando mesa"
+                ' Every turn starts again from the test's start angle, so its absolute targets
+                ' repeat the first turn's.
+                mvarSoloParaRegistrarAnguloTeorico = mvarAnguloInicioTest
                 ' Every series starts from the test origin. If positioning fails, the operator may
                 ' choose to keep going.
                 salida = PosicionarMesaInicioTest()

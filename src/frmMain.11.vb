@@ -484,6 +484,7 @@ L0:
             COL_MESA = 0
 
             'Si el test no es horizonal, sólo inicializará el vector 0
+            ReDim VectorDeTests(COL_MESA) ' A manual test records a single series.
             VectorDeTests(COL_MESA) = New clsSerieTest
             VectorDeTests(COL_MESA).HoraInicioVuelta = Now
             VectorDeTests(COL_MESA).NombreDeLaSerie = "Serie " & COL_MESA

@@ -53,7 +53,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub btnMovimientoJOG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAvanzarMjog.Click
+    Private Sub btnMovimientoJOG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAvanzarMjog.Click, btnRetrocederMJog.Click
         Try
             If sldVelocidad.Value = 0 Then
                 MsgBox("Operación no válida: primero seleccione la velocidad deseada", MsgBoxStyle.Information, "Error")

@@ -245,24 +245,30 @@ Public Class DispositivosTests
         Next
     End Sub
 
-    <Fact>
-    Public Sub J15_JogHastaParar()
-        Banco()
+    ' Jogs with a button until Parar; gives back the turn made, forwards positive.
+    Private Shared Function Jog(ByVal Boton As Func(Of Button)) As Decimal
         Dim Principal = Ui.Leer(Function() Ui.Principal)
         Dim Inicio = Posicion()
         ' The JOG handler loops until Parar, so it is started without waiting for it.
         Principal.BeginInvoke(New Action(Sub()
                                              Principal.sldVelocidad.Value = 20
-                                             Principal.btnAvanzarMjog.PerformClick()
+                                             Boton().PerformClick()
                                          End Sub))
         Ui.Esperar(Function() S310_EstadoTRJ.JogMoveActive = Estado_SINO.SI AndAlso Not Ui.Principal.btnHome.Enabled, 5)
         Threading.Thread.Sleep(500)
         Ui.Ejecutar(Sub() Ui.Principal.btnPararMesa.PerformClick())
         Ui.Esperar(Function() Ui.Principal.btnHome.Enabled, 5)
         Dim Parada = Posicion()
-        Assert.InRange((Parada - Inicio + 360) Mod 360, 5D, 60D)
         Threading.Thread.Sleep(300)
         Assert.Equal(Parada, Posicion())
+        Return (Parada - Inicio + 540) Mod 360 - 180
+    End Function
+
+    <Fact>
+    Public Sub J15_JogAvanzarYRetrocederHastaParar()
+        Banco()
+        Assert.InRange(Jog(Function() Ui.Principal.btnAvanzarMjog), 5D, 60D)
+        Assert.InRange(Jog(Function() Ui.Principal.btnRetrocederMJog), -60D, -5D)
     End Sub
 
     <Fact>

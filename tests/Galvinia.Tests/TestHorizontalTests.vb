@@ -79,7 +79,7 @@ Public Class TestHorizontalTests
     End Sub
 
     <Fact>
-    Public Sub PasoConfiguradoYDeslizadoresDanAngulosYRpmEnAbsolutoYCartesiana()
+    Public Sub PasoConfiguradoYDeslizadoresDanAngulosYRpmEnAbsolutoYCartesianaEnCadaVuelta()
         Ensayo.Preparar()
         Ui.Ejecutar(Sub()
                         With Ui.Principal
@@ -95,6 +95,7 @@ Public Class TestHorizontalTests
                             .rbnPasoConfig.Checked = True
                             .nudIntervaloPaso.Value = 120
                             .rbnMovimientoAbsoluto.Checked = True
+                            .nudNumVueltasXtest.Value = 2
                             .rbtnVisual_Cartesiana.Checked = True
                             Assert.Equal(3, .nudNumPasosTest.Value)
                             .sldSegundosRampas.Value = 1500
@@ -106,7 +107,9 @@ Public Class TestHorizontalTests
         Ensayo.Ejecutar()
         Ui.Ejecutar(Sub()
                         With Ui.Principal
-                            Assert.Equal({0R, 120R, 240R, 0R}, Galvinia.frmMain.VectorDeTests(0).MedidasAngulos.Take(4).Select(Function(a) Math.Round(a, 1)).ToArray())
+                            For Each Vuelta In Galvinia.frmMain.VectorDeTests
+                                Assert.Equal({0R, 120R, 240R, 0R}, Vuelta.MedidasAngulos.Take(4).Select(Function(a) Math.Round(a, 1)).ToArray())
+                            Next
                             ' Cartesian: the curve is closed at 360 with the first reading.
                             Assert.Equal({0R, 120R, 240R, 0R, 360R}, Ensayo.Angulos(.chartTest.Series(0)))
                             Assert.Equal(4, .dgvResultados("cNumPtos", 0).Value)

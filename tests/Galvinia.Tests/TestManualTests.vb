@@ -2,6 +2,8 @@ Public Class TestManualTests
     <Fact>
     Public Sub TestManualTomaLasPosicionesQueEnviaLaMesa()
         Ensayo.Preparar(Manual:=True)
+        ' Vueltas/test as saved by default: a manual test still records one series.
+        Ui.Ejecutar(Sub() Ui.Principal.nudNumVueltasXtest.Value = 2)
         ' Mono's SerialPort never raises DataReceived: a thread raises it, as .NET does, while bytes wait.
         Dim Forma = Ui.Leer(Function() Ui.Principal)
         Dim Recibir = GetType(Galvinia.frmMain).GetMethod("ComMotor_DataReceived", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
@@ -26,7 +28,7 @@ Public Class TestManualTests
                             Assert.InRange(Serie.NumPuntosSerie(), 5, 6)
                             Assert.Equal(1, .dgvResultados.Rows.Count)
                             Assert.Equal(Serie.NumPuntosSerie(), .dgvResultados("cNumPtos", 0).Value)
-                            Assert.Equal({"Serie 0"}, .chartTest.Series.Select(Function(s) s.Name).Take(1))
+                            Assert.Equal({"Serie 0"}, .chartTest.Series.Select(Function(s) s.Name).Where(Function(n) n.StartsWith("Serie")))
                             Assert.Equal({"Test finalizado"}, Ui.Mensajes)
                         End With
                     End Sub)
