@@ -98,14 +98,18 @@ Module ModPDFv2
 
             If (frmMain.sTabHorizontal.Visible And (IndFila > -1)) Then
                 'Representamos La Intensidad Luminosa y resumen.
-                Dim xInteMaxima As String = " " & frmMain.dgvResultados.Item("cMax", IndFila).Value
-                ' Statistics are read from dgvResultados row IndFila as text, with a leading
-                ' space.
-                Dim xInteMinima As String = " " & frmMain.dgvResultados.Item("cMin", IndFila).Value
-                Dim xInteMedia As String = " " & frmMain.dgvResultados.Item("cMedia", IndFila).Value
-                Dim xInteMediana As String = " " & frmMain.dgvResultados.Item("cMediana", IndFila).Value
-                Dim xPercentil As String = " " & frmMain.dgvResultados.Item("cPercentil", IndFila).Value
-                Dim xDevTipica As String = " " & frmMain.dgvResultados.Item("cDesTip", IndFila).Value
+                ' IndFila is the curve's index in chartTest; its statistics are read, as text with
+                ' a leading space, from the grid row of the horizontal test with that curve's name.
+                Dim FilaGrid As Integer = IndFila
+                For f As Integer = 0 To frmMain.dgvResultados.Rows.Count - 1
+                    If frmMain.dgvResultados("cTipoTest", f).Value = 0 And frmMain.dgvResultados("cNombre", f).Value = frmMain.chartTest.Series(IndFila).Name Then FilaGrid = f
+                Next
+                Dim xInteMaxima As String = " " & frmMain.dgvResultados.Item("cMax", FilaGrid).Value
+                Dim xInteMinima As String = " " & frmMain.dgvResultados.Item("cMin", FilaGrid).Value
+                Dim xInteMedia As String = " " & frmMain.dgvResultados.Item("cMedia", FilaGrid).Value
+                Dim xInteMediana As String = " " & frmMain.dgvResultados.Item("cMediana", FilaGrid).Value
+                Dim xPercentil As String = " " & frmMain.dgvResultados.Item("cPercentil", FilaGrid).Value
+                Dim xDevTipica As String = " " & frmMain.dgvResultados.Item("cDesTip", FilaGrid).Value
                 Dim Observacion As String = frmMain.txtObservaciones.Text
                 'Page-1
                 Dim PDFPage1 As New PdfPage
@@ -176,8 +180,8 @@ Module ModPDFv2
                 'Retorno al valor original el tamaño del chart.
                 frmMain.chartTest.Height = AltoOriginalGrafico
                 frmMain.chartTest.Width = AnchoOriginalGrafico
-                ' The series index is the grid row index, so chartTest must hold at least IndFila
-                ' + 1 series. An index out of range goes to the Catch handler.
+                ' chartTest must hold at least IndFila + 1 series. An index out of range goes to
+                ' the Catch handler.
                 frmMain.chartTest.Series(IndFila).IsVisibleInLegend = True
 
                 frmMain.chartTest.Titles(0).Visible = True

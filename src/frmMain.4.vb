@@ -39,12 +39,12 @@ Partial Public Class frmMain
             Dim Postmin As Integer = -1
             Dim cont As String = Modo_TestActual()
             Dim ContadorSeriesActivas As Integer = 0
-            Dim PosCorreccion As Integer = 0
-            For k As Integer = 0 To dgvResultados.Rows.Count - 1
-                ' Counts the visible rows of the current mode, and that count is the divisor of
-                ' the average below. If no row qualifies, Postmin stays -1 and VectorDeTests(-1)
-                ' throws, which ends in the error box of the Catch.
-                If dgvResultados("cVer", k).Value = True And dgvResultados("cModo", k).Value = cont Then
+            For PosCorreccion As Integer = 0 To VectorDeTests.Count - 1
+                ' Counts the visible curves of the current mode, picked by name as in the sum
+                ' below, and that count is the divisor of the average below. If none qualifies,
+                ' Postmin stays -1 and VectorDeTests(-1) throws, which ends in the error box of
+                ' the Catch.
+                If Es_Visible_SerieEnGrid(cont, VectorDeTests(PosCorreccion).NombreDeLaSerie) Then
                     ContadorSeriesActivas += 1
                     If TieneMinimo Then
                         NumPuntosMinimo = VectorDeTests(PosCorreccion).NumPuntosSerie
@@ -54,7 +54,6 @@ Partial Public Class frmMain
                         NumPuntosMinimo = VectorDeTests(PosCorreccion).NumPuntosSerie
                         Postmin = PosCorreccion
                     End If
-                    PosCorreccion += 1
                 End If
             Next
 

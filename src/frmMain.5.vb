@@ -523,7 +523,7 @@ Partial Public Class frmMain
                     ' Now is formatted with the current culture.
                     Dim sChain As String = "Nombre Test: " & txtIDTest.Text & " - " & "Fecha: " & Now & vbCrLf
                     ' Fields are tab-separated even when the .csv filter is chosen.
-                    sChain = sChain & "Serie" & vbTab & "Nº puntos" & vbTab & "Máx" & vbTab & "Min" & vbTab & "Media" & vbTab & "Mediana" & vbTab & "Percentil" & vbTab & "Desviación" & vbTab & "RPM" & vbTab & "T. vuelta" & vbCrLf
+                    sChain = sChain & "Modo" & vbTab & "Serie" & vbTab & "Nº puntos" & vbTab & "Máx" & vbTab & "Min" & vbTab & "Media" & vbTab & "Mediana" & vbTab & "Percentil" & vbTab & "Desviación" & vbTab & "RPM" & vbTab & "T. vuelta" & vbCrLf
                     For fila = 0 To dgvResultados.Rows.Count - 1
                         sChain = sChain & dgvResultados.Rows(fila).Cells("cModo").Value & vbTab & dgvResultados.Rows(fila).Cells("cNombre").Value & vbTab & dgvResultados.Rows(fila).Cells("cNumPtos").Value & vbTab & dgvResultados.Rows(fila).Cells("cMax").Value & vbTab & dgvResultados.Rows(fila).Cells("cMin").Value & vbTab & dgvResultados.Rows(fila).Cells("cMedia").Value & vbTab & dgvResultados.Rows(fila).Cells("cMediana").Value & vbTab & dgvResultados.Rows(fila).Cells("cPercentil").Value & vbTab & dgvResultados.Rows(fila).Cells("cDesTip").Value & vbTab & dgvResultados.Rows(fila).Cells("cRPM").Value & vbTab & dgvResultados.Rows(fila).Cells("cTVuelta").Value & vbCrLf
                     Next

@@ -13,8 +13,8 @@ Public Class InformePdfTests
                         With Ui.Principal
                             .nudNumVueltasXtest.Value = Vueltas
                             .nudNumPasosTest.Value = Puntos
+                            .SuperTabControl1.SelectedTab = If(Vertical, .sTabVertical, .sTabHorizontal)
                             If Vertical Then
-                                .SuperTabControl1.SelectedTab = .sTabVertical
                                 .rbtnTestVert_1.Checked = True
                                 .nudAng_1.Value = 340
                                 .nudTestVert1_Offset.Value = 40
@@ -66,22 +66,24 @@ Public Class InformePdfTests
     Public Sub PdfDeSerieHorizontalYVertical()
         Ensayo.Preparar()
         Ui.Ejecutar(Sub() Ui.Principal.mnuTestHor_Vert.PerformClick())
-        Ensayar(4)
+        ' The vertical test first: the horizontal curve's grid row is the second one.
         Ensayar(36, 1, True)
+        Ensayar(4)
         Dim Carpeta = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
-        Dim Maximo As String = Nothing
+        Dim Horizontal As String() = Nothing
         Ui.Ejecutar(Sub()
                         With Ui.Principal
                             .txtTituloPDF.Text = "Informe de la linterna"
                             .txtObservaciones.Text = "Sin incidencias"
                             .txtModelo.Text = "LX-7"
-                            Maximo = CStr(.dgvResultados.Item("cMax", 0).Value)
+                            Assert.Equal("Horz.", .dgvResultados.Item("cModo", 1).Value)
+                            Horizontal = {"cMax", "cMin", "cMedia"}.Select(Function(c) " " & CStr(.dgvResultados.Item(c, 1).Value)).ToArray()
                         End With
                     End Sub)
         Assert.Equal("", HacerPdf(Path.Combine(Carpeta, "boton.pdf")))
         Dim Boton = Paginas(Path.Combine(Carpeta, "boton.pdf"))
         Assert.Equal(2, Boton.Length)
-        For Each t In {"Informe de la linterna", "Informe de resultados", "LX-7", " " & Maximo, "Sin incidencias", "Pag. 1/2"}
+        For Each t In {"Informe de la linterna", "Informe de resultados", "LX-7", "Sin incidencias", "Pag. 1/2"}.Concat(Horizontal)
             Assert.Contains(t, Boton(0))
         Next
         For Each t In {"Informe de la linterna", "Test Vertical", "Resultados Inicio", "Divergencia:", "Resultados Colorimetría:", "Pag. 2/2"}
@@ -91,10 +93,8 @@ Public Class InformePdfTests
         Assert.Equal("Datos guardados con éxito.", HacerPdf(Path.Combine(Carpeta, "todos"), Function() Ui.Principal.GuardarResultadosTodosToolStripMenuItem))
         Assert.Equal(2, Paginas(Path.Combine(Carpeta, "todos.pdf")).Length)
         Assert.Equal("Datos guardados con éxito.", HacerPdf(Path.Combine(Carpeta, "uno"), Function() Ui.Principal.GuardarResultadosToolStripMenuItem))
-        Dim Vertical = Paginas(Path.Combine(Carpeta, "uno.pdf"))
-        Assert.Equal(1, Vertical.Length)
-        Assert.Contains("Divergencia:", Vertical(0))
-        Assert.Contains("LX-7", Vertical(0))
+        Dim Uno = Assert.Single(Paginas(Path.Combine(Carpeta, "uno.pdf")))
+        Assert.All(Horizontal.Concat({"LX-7"}), Sub(t) Assert.Contains(t, Uno))
         Directory.Delete(Carpeta, True)
     End Sub
 

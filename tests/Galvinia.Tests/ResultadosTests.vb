@@ -230,6 +230,19 @@ Public Class ResultadosTests
     End Sub
 
     <Fact>
+    Public Sub PromedioDejaFueraLaPrimeraCurvaSinMarcar()
+        Recuperar()
+        Ui.Ejecutar(Sub()
+                        Ocultar(0)
+                        F.dtabOpciones.SelectedTab = F.dtabPromedio
+                        F.btnPromediarMedidas.PerformClick()
+                        Assert.Equal({"Promedio finalizado."}, Ui.Mensajes)
+                        Dim V = Galvinia.frmMain.VectorDeTests
+                        Assert.Equal(V(1).MedidasIluminancia.Take(5), F.chartTest.Series("Serie Promedio").Points.Take(5).Select(Function(p) p.YValues(0)))
+                    End Sub)
+    End Sub
+
+    <Fact>
     Public Sub VistaPolarPuntosOcultarGrosorEscalaMaximizarCieYObservaciones()
         Recuperar()
         Ui.Ejecutar(Sub()
@@ -258,6 +271,7 @@ Public Class ResultadosTests
                             .txtColorPosY.Text = "0.4"
                             Dim Centro = New Point(.lblPuntero.Left + .lblPuntero.Width \ 2, .lblPuntero.Top + .lblPuntero.Height \ 2)
                             Dim Img = .pboxColor.Image.Size
+                            Assert.True(Centro.X > 0 And Centro.X < .pboxColor.Width / 2 And Centro.Y > 0 And Centro.Y < .pboxColor.Height / 2)
                             Assert.InRange(Centro.X, (34 + 168) * .pboxColor.Width / Img.Width - 2, (34 + 168) * .pboxColor.Width / Img.Width + 2)
                             Assert.InRange(Centro.Y, (19 + 280) * .pboxColor.Height / Img.Height - 2, (19 + 280) * .pboxColor.Height / Img.Height + 2)
                             .txtObservaciones.Text = "linea uno" & vbCrLf & "linea dos"
@@ -274,6 +288,8 @@ Public Class ResultadosTests
         Ui.Ejecutar(Sub() F.ExportarTablaResumenToolStripMenuItem.PerformClick())
         Dim L = Lineas(Tabla)
         Assert.Equal(4, L.Length)
+        Assert.Equal({"Modo", "Serie", "Nº puntos"}, L(1).Split(vbTab(0)).Take(3))
+        Assert.Equal(11, L(1).Split(vbTab(0)).Length)
         Ui.Ejecutar(Sub()
                         For Each Fila As DataGridViewRow In F.dgvResultados.Rows
                             Dim Campos = {"cModo", "cNombre", "cNumPtos", "cMax", "cMin", "cMedia", "cMediana", "cPercentil", "cDesTip", "cRPM", "cTVuelta"}.Select(Function(c) CStr(Fila.Cells(c).Value))
