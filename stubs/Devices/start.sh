@@ -46,7 +46,10 @@ grep -q "Devices ready" "$tmp/devices.log" || { echo "start.sh: stand-in did not
 # MonoPosixHelper's set_signal (DTR/RTS) fails on a pty, and so does set_attributes once the pty
 # already has the requested speed (a second Open: glibc's tcsetattr sees the pty drop PARENB/CS7).
 # Both are mapped to a harmless call, before the library's own dllmap line; socat keeps the pty raw.
-sed '0,/<dllmap dll="MonoPosixHelper"/s||<dllmap dll="MonoPosixHelper"><dllentry dll="libc.so.6" name="set_signal" target="getpid"/><dllentry dll="libc.so.6" name="set_attributes" target="getpid"/></dllmap>\n&|' \
+# user32.dll (Windows only) stands in the same way: ReleaseCapture and SendMessageA, with which the
+# progress panel's title lets Windows drag the panel, do nothing here and the panel stays in place.
+sed -e '0,/<dllmap dll="MonoPosixHelper"/s||<dllmap dll="MonoPosixHelper"><dllentry dll="libc.so.6" name="set_signal" target="getpid"/><dllentry dll="libc.so.6" name="set_attributes" target="getpid"/></dllmap>\n&|' \
+    -e 's|</configuration>|<dllmap dll="user32.dll"><dllentry dll="libc.so.6" name="ReleaseCapture" target="getpid"/><dllentry dll="libc.so.6" name="SendMessageA" target="getpid"/></dllmap>\n&|' \
     /etc/mono/config >"$tmp/mono-config"
 export MONO_CONFIG=$tmp/mono-config
 export MONO_IOMAP=all

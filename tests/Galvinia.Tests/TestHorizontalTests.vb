@@ -159,6 +159,38 @@ Public Class TestHorizontalTests
     End Sub
 
     <Fact>
+    Public Sub PulsarElTituloDelPanelDeProgresoNoInterrumpeElTest()
+        Ensayo.Preparar()
+        Dim Pulsado = False
+        Dim Fallo As Exception = Nothing
+        Ui.Ejecutar(Sub()
+                        Ui.Principal.nudNumPasosTest.Value = 4
+                        Dim Reloj As New Timer With {.Interval = 50}
+                        AddHandler Reloj.Tick, Sub()
+                                                   If Not Ui.Principal.pnlProgreso.Visible Then Return
+                                                   Reloj.Stop()
+                                                   Try
+                                                       GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Ui.Principal.lblPanelInfo, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                                                       Pulsado = True
+                                                   Catch ex As Exception
+                                                       Fallo = ex
+                                                   End Try
+                                               End Sub
+                        Reloj.Start()
+                    End Sub)
+        Ensayo.Ejecutar()
+        Assert.Null(Fallo)
+        Assert.True(Pulsado)
+        Ui.Ejecutar(Sub()
+                        With Ui.Principal
+                            Assert.Equal({"Test finalizado"}, Ui.Mensajes)
+                            Assert.True(.Visible And Not .IsDisposed)
+                            Assert.Equal(1, .dgvResultados.Rows.Count)
+                        End With
+                    End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PararTestAMitadNoDejaResultados()
         Ensayo.Preparar()
         Ui.Ejecutar(Sub() Ui.Principal.nudNumPasosTest.Value = 36)
