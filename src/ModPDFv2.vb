@@ -159,6 +159,7 @@ Module ModPDFv2
                 Dim bmpChart As New Bitmap(frmMain.chartTest.Width - 20, frmMain.chartTest.Height - 10)
                 frmMain.chartTest.DrawToBitmap(bmpChart, frmMain.chartTest.DisplayRectangle)
                 Dim ChartImage As XImage = ImagenPDF(bmpChart)
+                bmpChart.Dispose()
                 frmMain.chartTest.ChartAreas(0).Visible = True
                 frmMain.chartTest.Legends(0).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
                 frmMain.chartTest.Legends(0).ShadowColor = Color1
@@ -306,7 +307,7 @@ Module ModPDFv2
                 Dim Dibujado As Boolean = True
                 LineaCompleta = Mid(Observacion, 1, IndiceCaracterFin)
                 ' With empty observations this loop never runs, and only the label box appears.
-                Do While (IndiceCaracterIni < Observacion.Length)
+                Do While (IndiceCaracterIni <= Observacion.Length)
                     ' Iteramos dentro de la cadena de texto de observaciones hasta que el tamaño ocupado por el texto ocupe mas
                     ' que la anchura de las dos celdas convinadas.
                     Do While ((gfxHor.MeasureString(LineaCompleta, fontStdBN).Width < ColBasica + ColBasicaGrande - 10) And (IndiceCaracterFin <= Observacion.Length))
@@ -512,6 +513,7 @@ Module ModPDFv2
                     bmpChart.SetResolution(300, 300)
                     frmMain.ChartVertical2.DrawToBitmap(bmpChart, frmMain.ChartVertical2.DisplayRectangle)
                     Dim ChartImage As XImage = ImagenPDF(bmpChart)
+                    bmpChart.Dispose()
                     ' Guardamos a fichero el grafico actual al tamaño minimo para poder redimensionar la hoja y guardar un fichero
                     ' mas comprimido.
                     Dim AltoChartImage As Integer = CInt(Altura / RatioLat) / (ChartImage.Width / ChartImage.Height)
@@ -524,6 +526,7 @@ Module ModPDFv2
                     bmpChart2.SetResolution(300, 300)
                     frmMain.ChartVertical2.DrawToBitmap(bmpChart2, frmMain.ChartVertical2.DisplayRectangle)
                     Dim ChartImage2 As XImage = ImagenPDF(bmpChart2)
+                    bmpChart2.Dispose()
                     ' The legend image sits at (340, 120), at the same size as the plot image.
                     gfxVert.DrawImage(ChartImage2, 340, 120, CInt(Altura / RatioLat), AltoChartImage)
 
@@ -547,7 +550,7 @@ Module ModPDFv2
                     '******************************************
                     Incluir_Resumen_Resultados(ColuRes, FilaD, frmMain.VectorDeTests_V2(IndFilaIn(2)), 1, gfxVert)
                     cResgitros = cResgitros + 1
-                    DivTotal = DivTotal + frmMain.VectorDeTests_V2(0).Divergencia
+                    DivTotal = DivTotal + frmMain.VectorDeTests_V2(IndFilaIn(2)).Divergencia
 
                 End If
                 '******************************************
@@ -590,6 +593,7 @@ Module ModPDFv2
                     bmpChart.SetResolution(300, 300)
                     frmMain.ChartVertical1.DrawToBitmap(bmpChart, frmMain.ChartVertical1.DisplayRectangle)
                     Dim ChartImage As XImage = ImagenPDF(bmpChart)
+                    bmpChart.Dispose()
                     ' Guardamos a fichero el grafico actual al tamaño minimo para poder redimensionar la hoja y guardar un fichero
                     ' mas comprimido.
                     If (PuntoCero) Then
@@ -608,6 +612,7 @@ Module ModPDFv2
                     bmpChart2.SetResolution(300, 300)
                     frmMain.ChartVertical1.DrawToBitmap(bmpChart2, frmMain.ChartVertical1.DisplayRectangle)
                     Dim ChartImage2 As XImage = ImagenPDF(bmpChart2)
+                    bmpChart2.Dispose()
                     ' The legend goes at the left edge, 120 down.
                     gfxVert.DrawImage(ChartImage2, 0, 120, CInt(Altura / RatioLat), AltoChartImage)
                     ' Mostramos el grafico original
@@ -634,7 +639,7 @@ Module ModPDFv2
                     ' Fin Dibujo de un cuadrado de color.
                     Incluir_Resumen_Resultados(ArgReducMoreTexto, FilaD, frmMain.VectorDeTests_V1(IndFilaIn(1)), 0, gfxVert)
                     cResgitros = cResgitros + 1
-                    DivTotal = DivTotal + frmMain.VectorDeTests_V1(0).Divergencia
+                    DivTotal = DivTotal + frmMain.VectorDeTests_V1(IndFilaIn(1)).Divergencia
 
                 End If
                 '******************************************
@@ -682,6 +687,7 @@ Module ModPDFv2
                     bmpChart.SetResolution(300, 300)
                     frmMain.ChartVertical3.DrawToBitmap(bmpChart, frmMain.ChartVertical3.DisplayRectangle)
                     Dim ChartImage As XImage = ImagenPDF(bmpChart)
+                    bmpChart.Dispose()
                     ' Guardamos a fichero el grafico actual al tamaño minimo para poder redimensionar la hoja y guardar un fichero
                     ' mas comprimido.
                     Dim AnchoChartImage As Integer = CInt(Altura / RatioLat)
@@ -696,6 +702,7 @@ Module ModPDFv2
                     bmpChart2.SetResolution(300, 300)
                     frmMain.ChartVertical3.DrawToBitmap(bmpChart2, frmMain.ChartVertical3.DisplayRectangle)
                     Dim ChartImage2 As XImage = ImagenPDF(bmpChart2)
+                    bmpChart2.Dispose()
                     ' The legend goes at x 0, y 350.
                     gfxVert.DrawImage(ChartImage2, 0, 350, CInt(Altura / RatioLat), AltoChartImage)
 
@@ -716,7 +723,7 @@ Module ModPDFv2
                     '******************************************
                     Incluir_Resumen_Resultados(ColuRes, FilaD, frmMain.VectorDeTests_V3(IndFilaIn(3)), 2, gfxVert)
                     cResgitros = cResgitros + 1
-                    DivTotal = DivTotal + frmMain.VectorDeTests_V3(0).Divergencia
+                    DivTotal = DivTotal + frmMain.VectorDeTests_V3(IndFilaIn(3)).Divergencia
 
 
                 End If
@@ -772,6 +779,7 @@ Module ModPDFv2
                 ' render falls outside it.
                 frmMain.pboxColor.DrawToBitmap(bmpColor, frmMain.pboxColor.DisplayRectangle)
                 Dim ImageInf As XImage = ImagenPDF(bmpColor)
+                bmpColor.Dispose()
                 gfxVert.DrawImage(ImageInf, ComienzoX, ComienzoY, CanPosX, CanPosY)
 
                 '=======================================================================
@@ -823,9 +831,9 @@ Module ModPDFv2
                     FilaA2 = 120
                 End If
                 ' Average over the blocks actually drawn, which cResgitros counts. Divergences
-                ' 1.2, 1.5 and 1.8 give 4.5 / 3 = 1.50. Format uses the current culture's decimal
-                ' separator.
-                Dim tmpDiv As String = Format(DivTotal / cResgitros, "0.00")
+                ' 1.2, 1.5 and 1.8 give 4.5 / 3 = 1.50; with no block drawn the value stays empty.
+                ' Format uses the current culture's decimal separator.
+                Dim tmpDiv As String = If(cResgitros > 0, Format(DivTotal / cResgitros, "0.00"), "")
                 Box(ColuA2, FilaA2, AnchoCeldas1, AltoCelda, fontStdBN, "Divergencia:", gfxVert, True, Transp, Negro, XStringAlignment.Near, XLineAlignment.Center)
                 Box(ColuA2 + AnchoCeldas1, FilaA2, AnchoCeldas2, AltoCelda, fontStdBN, tmpDiv, gfxVert, True, Transp, Negro, XStringAlignment.Near, XLineAlignment.Center)
 

@@ -314,7 +314,7 @@ Public Class clsSerieTest
 
             ' Renames the series before adding it, because Series.Add rejects a name already in
             ' the collection.
-            If Chart_Visualizar.Series.IndexOf(Me.NombreDeLaSerie) > 0 Then
+            If Chart_Visualizar.Series.IndexOf(Me.NombreDeLaSerie) > -1 Then
                 Me.NombreDeLaSerie = "Temp " & FormatDateTime(Now, DateFormat.ShortTime)
             End If
 

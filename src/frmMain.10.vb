@@ -37,11 +37,11 @@ Partial Public Class frmMain
                 kncPosicionMesa.KnobColor.KnobIndicatorPointerBorderColor = Nothing
                 kncPosicionMesa.Value = posActual
             End If
-            ' In manual mode the text is appended to whatever the label already holds; only the
-            ' automatic branch starts it again from the speed line.
+            ' In manual mode the label holds only the position; the automatic branch starts it from
+            ' the speed line.
             If mvarEsMesaManual Then
                 'Actualiza la información en el lvw general 
-                lblInfoActual.Text = lblInfoActual.Text & "Posición actual: " & posActual & vbCrLf
+                lblInfoActual.Text = "Posición actual: " & posActual & vbCrLf
                 'CASO DE COMUNICACIÓN MANUAL DE LA MESA
                 'Actualiza ventana y líneas de estado
                 If lblAnguloAbsoluto.Visible Then

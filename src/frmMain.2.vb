@@ -220,12 +220,14 @@ Partial Public Class frmMain
                 Call EJECUTAR_TEST_MANUAL()
             End If
 
-            ' Returns True once the run has been started; any exception returns False with no
-            ' message.
+            ' Returns True once the run has been started; any exception returns False after its
+            ' message, with the controls restored as Parar does.
             Ejecutar_Test = True
 
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            btnPararTest_Click(Nothing, Nothing)
             Ejecutar_Test = False
             Exit Function
         End Try
@@ -300,12 +302,12 @@ Partial Public Class frmMain
                 dgvResultados.Rows.RemoveAt(PosicionFila)
 
                 ' The last entry needs no shift; the ReDim alone drops it.
-                If PosicionFila < VectorDeTests.Count - 1 Then
+                If PosicionFilaEnGrafica < VectorDeTests.Count - 1 Then
                     ' Shifts every entry after the deleted one down by one place. Example: with 5
-                    ' tests and row 1 removed, entries 2..4 move to 1..3, and the ReDim below
-                    ' trims the array to indices 0..3. This relies on grid row order matching
-                    ' VectorDeTests order.
-                    Array.Copy(VectorDeTests, PosicionFila + 1, VectorDeTests, PosicionFila, VectorDeTests.Count - 1 - (PosicionFila + 1) + 1)
+                    ' tests and series 1 removed, entries 2..4 move to 1..3, and the ReDim below
+                    ' trims the array to indices 0..3. This relies on chart series order matching
+                    ' VectorDeTests order, as the rename does.
+                    Array.Copy(VectorDeTests, PosicionFilaEnGrafica + 1, VectorDeTests, PosicionFilaEnGrafica, VectorDeTests.Count - 1 - (PosicionFilaEnGrafica + 1) + 1)
                 End If
                 ReDim Preserve VectorDeTests(VectorDeTests.Count - 2)
 

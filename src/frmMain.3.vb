@@ -78,17 +78,17 @@ Partial Public Class frmMain
                     IndexCurvaChart = Chart_Actual.Series.IndexOf(NombreCurva)   'Si hay una serie con EL MISMO NOMBRE en el chart, se borra. Si existe.
                     Dim RespuestaUsuario As MsgBoxResult
 
-                    If IndiceFilaChart >= 0 Then
+                    If IndexCurvaChart >= 0 Then
                         RespuestaUsuario = MsgBox("¿Está seguro de que desea eliminar la curva """ & Chart_Actual.Series(IndexCurvaChart).Name & """ del Test " & Modo_TestActual() & "?", MsgBoxStyle.YesNoCancel, "Eliminar curva")
 
                         If RespuestaUsuario = MsgBoxResult.Yes Then
                             ' The chart series, the grid row and VectorDeTests are removed in
-                            ' step, so VectorDeTests(i) keeps matching grid row i.
+                            ' step, so VectorDeTests(i) keeps matching chart series i.
                             Chart_Actual.Series.RemoveAt(IndexCurvaChart)
                             dgvResultados.Rows.RemoveAt(IndiceFilaChart)
 
                             'Elimino también de los vectores de tests:
-                            If IndiceFilaChart < VectorDeTests.Count - 1 Then Array.Copy(VectorDeTests, IndiceFilaChart + 1, VectorDeTests, IndiceFilaChart, VectorDeTests.Count - 1 - (IndiceFilaChart + 1) + 1)
+                            If IndexCurvaChart < VectorDeTests.Count - 1 Then Array.Copy(VectorDeTests, IndexCurvaChart + 1, VectorDeTests, IndexCurvaChart, VectorDeTests.Count - 1 - (IndexCurvaChart + 1) + 1)
                             ReDim Preserve VectorDeTests(VectorDeTests.Count - 2)
 
                             Actualizar_VectorDeTests_Actual()
@@ -111,8 +111,7 @@ Partial Public Class frmMain
             End If
 
         Catch ex As Exception
-            ' Errors here only reach the console; the user sees no message.
-            Console.WriteLine(Err.Description)
+            MsgBox(Err.Description, MsgBoxStyle.Critical)
         End Try
     End Sub
 

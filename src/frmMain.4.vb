@@ -314,8 +314,7 @@ Partial Public Class frmMain
             End If
 
         Catch ex As Exception
-            ' Failures go only to the console, so the user sees no message.
-            Console.WriteLine("Error al exportar csv del promedio. Error: " & ex.Message)
+            MsgBox("Error al exportar csv del promedio. Error: " & ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Sub

@@ -349,12 +349,13 @@ Partial Public Class frmMain
             If Grafica_Actual.Series.IndexOf("Mínimo") > 0 Then Grafica_Actual.Series.Remove(Grafica_Actual.Series("Mínimo"))
             If Grafica_Actual.Series.IndexOf("Media") > 0 Then Grafica_Actual.Series.Remove(Grafica_Actual.Series("Media"))
             If Grafica_Actual.Series.IndexOf("Percentil") > 0 Then Grafica_Actual.Series.Remove(Grafica_Actual.Series("Percentil"))
+            ' The divergence bracket goes too, so that no line of its own sits between the curves.
+            If Grafica_Actual.Series.IndexOf("Div") > 0 Then Grafica_Actual.Series.Remove(Grafica_Actual.Series("Div"))
 
             ' A negative row only clears the old summary lines.
             If NumSerie < 0 Then Exit Sub
 
             Dim MiSerie As Series = Nothing
-            If mvarNumTestVertical = 0 Then
 
                 Dim mvarValorResumen As Double
 
@@ -416,13 +417,11 @@ Partial Public Class frmMain
                     MiSerie.Points.AddXY(0, mvarValorResumen)
                 End If
 
-            End If
 
             If mvarNumTestVertical > 0 Then
                 'Alfotométro
-                If Grafica_Actual.Series.IndexOf("Div") > 0 Then Grafica_Actual.Series.Remove(Grafica_Actual.Series("Div"))
 
-                If VectorDeTests(0).PtoDiv_1.Y > -1 And VectorDeTests(0).PtoDiv_2.Y > -1 Then
+                If VectorDeTests(NumSerie).PtoDiv_1.Y > -1 And VectorDeTests(NumSerie).PtoDiv_2.Y > -1 Then
                     ' The four points draw a bracket: (x1,0), (x1,y1), (x2,y2), (x2,0). The line
                     ' is skipped when either point has Y of -1 or less.
                     MiSerie = Grafica_Actual.Series.Add("Div")
@@ -432,15 +431,15 @@ Partial Public Class frmMain
                     MiSerie.ChartType = (SeriesChartType.Line)
 
                     'Primero un punto en 0 en el eje y (para el punto intermedio en x, y=0)
-                    MiSerie.Points.AddXY(VectorDeTests(0).PtoDiv_1.X, 0)
+                    MiSerie.Points.AddXY(VectorDeTests(NumSerie).PtoDiv_1.X, 0)
 
                     'Luego en el centro en X, antes de la línea
-                    MiSerie.Points.AddXY(VectorDeTests(0).PtoDiv_1.X, VectorDeTests(0).PtoDiv_1.Y)
+                    MiSerie.Points.AddXY(VectorDeTests(NumSerie).PtoDiv_1.X, VectorDeTests(NumSerie).PtoDiv_1.Y)
 
-                    MiSerie.Points.AddXY(VectorDeTests(0).PtoDiv_2.X, VectorDeTests(0).PtoDiv_2.Y)
+                    MiSerie.Points.AddXY(VectorDeTests(NumSerie).PtoDiv_2.X, VectorDeTests(NumSerie).PtoDiv_2.Y)
 
                     'Luego en el centro en X, despues de la línea
-                    MiSerie.Points.AddXY(VectorDeTests(0).PtoDiv_2.X, 0)
+                    MiSerie.Points.AddXY(VectorDeTests(NumSerie).PtoDiv_2.X, 0)
 
                 End If
             End If

@@ -105,7 +105,7 @@ Partial Public Class frmMain
 
     Private Sub btnEstablecerPosicionCeroRelativo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEstablecerPosicionCeroRelativo.Click
 
-        Dim cantidadMoverV1 As Integer = 0
+        Dim cantidadMoverV1 As Decimal = 0
         Try
 
             If MsgBox("Se va a establecer la posición actual como el nuevo cero relativo" & vbCrLf &
@@ -113,7 +113,7 @@ Partial Public Class frmMain
 
 
             'CALCULAR POSICION restante, PARA SABER CUANTO ROTAR
-            cantidadMoverV1 = CInt(S310_PosicionActualMesa())
+            cantidadMoverV1 = S310_PosicionActualMesa()
 
             If Not S310_SetReferenciaHome(0) Then
                 MsgBox("Error en al enviar la orden")
@@ -198,6 +198,8 @@ Partial Public Class frmMain
 
             HabilitarControlesMesa(True)
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            HabilitarControlesMesa(True)
             Exit Sub
         End Try
 
@@ -254,6 +256,8 @@ Partial Public Class frmMain
             lnkActualizarPosicionMesa_LinkClicked(Nothing, Nothing)
             HabilitarControlesMesa(True)
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            HabilitarControlesMesa(True)
             Exit Sub
         End Try
     End Sub

@@ -48,7 +48,7 @@ Partial Public Class frmMain
 
     Private CTE_MODO_TEST As Boolean = False
 
-    Private PosicionAbsolutaVsRelativa As Integer = -1
+    Private PosicionAbsolutaVsRelativa As Decimal = -1
     Private mvarNombreSeriePrevioAlCambio As String = ""
 
     Public Sub New()
@@ -340,10 +340,10 @@ Partial Public Class frmMain
     End Sub
 
 
-    Delegate Sub TomarMedidaFotometro_Delegate()
-    Public Invk_TomarmedidaFotometro As New TomarMedidaFotometro_Delegate(Sub()
-                                                                              TomarMedidaFotometroV2()
-                                                                          End Sub)
+    Delegate Function TomarMedidaFotometro_Delegate() As MedidaFotometro
+    Public Invk_TomarmedidaFotometro As New TomarMedidaFotometro_Delegate(Function()
+                                                                              Return TomarMedidaFotometroV2()
+                                                                          End Function)
 
     Private Sub TomarMedidaFotometroHilo()
         Try
@@ -365,9 +365,9 @@ Partial Public Class frmMain
         Dim rslt As New MedidaFotometro
         Try
             ' From a worker thread the measurement is run on the UI thread, because it touches
-            ' labels and message boxes.
+            ' labels and message boxes, and its result is handed back.
             If Me.InvokeRequired Then
-                Me.Invoke(Invk_TomarmedidaFotometro)
+                Return Me.Invoke(Invk_TomarmedidaFotometro)
             Else
                 Dim resp = ""
                 rslt.ResultadoMedicion = False
@@ -398,9 +398,10 @@ Partial Public Class frmMain
                             resp = ComFotometro.ReadLine
                         Else
                             ' Forcing the caption to "Conectar" makes the click handler take the
-                            ' connect path and reopen the port before reading.
+                            ' connect path and reopen the port; the request is then sent again.
                             btnConectar.Text = "Conectar"
                             btnConectar_Click(Nothing, Nothing)
+                            EnviarTramaSerieAlFotometro(mensaje)
                             resp = ComFotometro.ReadLine
                         End If
                     End If

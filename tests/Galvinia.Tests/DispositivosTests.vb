@@ -80,6 +80,12 @@ Public Class DispositivosTests
         Assert.Equal(Format(Lux, "##,###,#0.0###") & " lx" & vbCrLf & Format(Lux, "##,###,##0.0###") & " cd", Bruto)
         Dim Corregido = 2 * Lux + 0.5D
         Assert.Equal(Format(Corregido, "##,###,#0.0###") & " lx" & vbCrLf & Format(Corregido * 9, "##,###,##0.0###") & " cd", Medir("2", "0.5", 3))
+        ' From a worker thread, as the continuous mode asks for it, the reading comes back too.
+        Dim Forma = Ui.Leer(Function() Ui.Principal)
+        Dim Tomar = GetType(Galvinia.frmMain).GetMethod("TomarMedidaFotometroV2", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim Medida As Galvinia.frmMain.MedidaFotometro = Threading.Tasks.Task.Run(Function() Tomar.Invoke(Forma, Nothing)).Result
+        Assert.True(Medida.ResultadoMedicion)
+        Assert.True(Medida.Lux > 0)
     End Sub
 
     <Fact>

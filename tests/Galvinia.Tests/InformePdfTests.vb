@@ -98,6 +98,21 @@ Public Class InformePdfTests
         Directory.Delete(Carpeta, True)
     End Sub
 
+    ''' <summary>The vertical page's average divergence is that of the curve checked, the second one.</summary>
+    <Fact>
+    Public Sub PdfDivergenciaDeLaCurvaVerticalMarcada()
+        ResultadosTests.Recuperar(ResultadosTests.ConVertical())
+        Ui.Ejecutar(Sub()
+                        For Each Fila In {0, 2}
+                            Ui.Principal.dgvResultados.Rows(Fila).Cells("cVer").Value = False
+                        Next
+                    End Sub)
+        Dim Nombre = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
+        Assert.Equal("", HacerPdf(Nombre))
+        Assert.Contains("Divergencia:  " & Format(20, "0.00") & " ", Paginas(Nombre)(1))
+        File.Delete(Nombre)
+    End Sub
+
     ''' <summary>
     ''' The PDF needs exactly one checked curve per test shown; an empty vertical test is allowed,
     ''' but not an empty report. No file dialog opens in these cases.

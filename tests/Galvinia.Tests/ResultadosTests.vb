@@ -18,7 +18,7 @@ Public Class ResultadosTests
         End Get
     End Property
 
-    Private Shared Sub Recuperar()
+    Friend Shared Sub Recuperar(Optional ByVal Fichero As String = Nothing)
         Ui.Arrancar()
         Ui.Ejecutar(Sub()
                         F.chkModoTest.Checked = True
@@ -26,11 +26,25 @@ Public Class ResultadosTests
                     End Sub)
         Ui.Mensajes.Clear()
         If Galvinia.frmMain.VectorDeTests?.FirstOrDefault() IsNot Nothing Then Ui.Respuestas.Enqueue(DialogResult.Yes)
-        Ui.Respuestas.Enqueue(Tst)
+        Ui.Respuestas.Enqueue(If(Fichero, Tst))
         Ui.Ejecutar(Sub() F.RecuperarTestsToolStripMenuItem.PerformClick())
         Ui.Respuestas.Clear()
         Ui.Mensajes.Clear()
     End Sub
+
+    ''' <summary>
+    ''' Resultados.tst with a vertical test 1 added: two curves that share the name "Serie 0", read at
+    ''' 0, 10, 20 and 30 degrees, whose half-intensity widths are 10 and 20.
+    ''' </summary>
+    Friend Shared Function ConVertical() As String
+        Dim L = File.ReadAllLines(Tst)
+        Dim Curva = Function(Valores As String) L(0) & vbCrLf & L(1) & vbCrLf & Valores.Replace(" ", vbTab) & vbCrLf & "0 10 20 30".Replace(" ", vbTab) & vbCrLf
+        Dim Secciones = Split(File.ReadAllText(Tst), "@@*@@")
+        Secciones(1) = Curva("0 0 100 0") & "#" & Curva("0 100 100 0")
+        Dim Nombre = Path.Combine(Dir, "vertical.tst")
+        File.WriteAllText(Nombre, String.Join("@@*@@", Secciones))
+        Return Nombre
+    End Function
 
     ''' <summary>Clicks the cVer box of a row, as the mouse does, and the program commits it.</summary>
     Private Shared Sub Ocultar(ByVal Fila As Integer)
@@ -191,6 +205,37 @@ Public Class ResultadosTests
                                 Assert.All(.chartTest.Series(Nombres(i)).Points, Sub(p) Assert.Equal(Valores(i), p.YValues(0)))
                             Next
                         End With
+                    End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A vertical test recovered after a horizontal one: the curve whose name is taken is drawn under
+    ''' a new name, the summary line is drawn on the vertical chart, and Borrar removes the entry of
+    ''' the curve deleted although the grid's horizontal rows come first.
+    ''' </summary>
+    <Fact>
+    Public Sub CurvasVerticalesTrasLasHorizontalesResumenYBorrado()
+        Recuperar(ConVertical())
+        Ui.Ejecutar(Sub()
+                        With F
+                            Dim Nombres = .ChartVertical1.Series.Select(Function(s) s.Name).ToArray()
+                            Assert.Equal("Serie 0", Nombres(0))
+                            Assert.StartsWith("Temp ", Nombres(1))
+                            Assert.Equal(Nombres(1), .dgvResultados("cNombre", 3).Value)
+                            Ocultar(2)
+                            .rbnMinima.Checked = True
+                            .rbnMaxima.Checked = True
+                            Assert.Equal({100.0R, 100, 100, 100}, .ChartVertical1.Series("Máximo").Points.Select(Function(p) p.YValues(0)))
+                            ' The divergence bracket is the shown curve's: half intensity at 5 and 25.
+                            Assert.Equal({5.0R, 5, 25, 25}, .ChartVertical1.Series("Div").Points.Select(Function(p) p.XValue))
+                            .dgvResultados.CurrentCell = .dgvResultados("cNombre", 2)
+                        End With
+                    End Sub)
+        Ui.Respuestas.Enqueue(DialogResult.Yes)
+        Ui.Ejecutar(Sub() F.btnBorrar.PerformClick())
+        Ui.Ejecutar(Sub()
+                        Assert.StartsWith("Temp ", Assert.Single(Galvinia.frmMain.VectorDeTests_V1).NombreDeLaSerie)
+                        Assert.Equal(3, F.dgvResultados.Rows.Count)
                     End Sub)
     End Sub
 

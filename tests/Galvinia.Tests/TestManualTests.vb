@@ -30,6 +30,8 @@ Public Class TestManualTests
                             Assert.Equal(Serie.NumPuntosSerie(), .dgvResultados("cNumPtos", 0).Value)
                             Assert.Equal({"Serie 0"}, .chartTest.Series.Select(Function(s) s.Name).Where(Function(n) n.StartsWith("Serie")))
                             Assert.Equal({"Test finalizado"}, Ui.Mensajes)
+                            ' Each pushed position replaces the line before it.
+                            Assert.Matches("^Posición actual: [0-9.,]+\r\n$", .lblInfoActual.Text)
                         End With
                     End Sub)
         Finally
