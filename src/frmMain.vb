@@ -341,9 +341,7 @@ Partial Public Class frmMain
 
 
     Delegate Function TomarMedidaFotometro_Delegate() As MedidaFotometro
-    Public Invk_TomarmedidaFotometro As New TomarMedidaFotometro_Delegate(Function()
-                                                                              Return TomarMedidaFotometroV2()
-                                                                          End Function)
+    Public Invk_TomarmedidaFotometro As New TomarMedidaFotometro_Delegate(AddressOf TomarMedidaFotometroV2)
 
     Private Sub TomarMedidaFotometroHilo()
         Try

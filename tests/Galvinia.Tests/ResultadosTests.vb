@@ -37,9 +37,10 @@ Public Class ResultadosTests
     ''' 0, 10, 20 and 30 degrees, whose half-intensity widths are 10 and 20.
     ''' </summary>
     Friend Shared Function ConVertical() As String
-        Dim L = File.ReadAllLines(Tst)
+        Dim Texto = File.ReadAllText(Tst)
+        Dim L = Split(Texto, vbCrLf)
         Dim Curva = Function(Valores As String) L(0) & vbCrLf & L(1) & vbCrLf & Valores.Replace(" ", vbTab) & vbCrLf & "0 10 20 30".Replace(" ", vbTab) & vbCrLf
-        Dim Secciones = Split(File.ReadAllText(Tst), "@@*@@")
+        Dim Secciones = Split(Texto, "@@*@@")
         Secciones(1) = Curva("0 0 100 0") & "#" & Curva("0 100 100 0")
         Dim Nombre = Path.Combine(Dir, "vertical.tst")
         File.WriteAllText(Nombre, String.Join("@@*@@", Secciones))
