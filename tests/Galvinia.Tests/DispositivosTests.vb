@@ -2,8 +2,8 @@ Imports System.Drawing
 Imports Galvinia.mod_S310
 
 ''' <summary>
-''' Device jobs: the photometer (J4, J9, J10), the connection panel (J5-J8) and the table behind
-''' the licence check (J11-J17), each through the program's own handlers against the stand-ins.
+''' Device jobs: the photometer, the connection panel and the table behind the licence check,
+''' each through the program's own handlers against the stand-ins.
 ''' </summary>
 Public Class DispositivosTests
     ' Each My.Resources access makes a new Bitmap, so images are compared by a pixel's colour.
@@ -37,7 +37,7 @@ Public Class DispositivosTests
     End Sub
 
     <Fact>
-    Public Sub J4_FotometroConectaDesconectaYSinDispositivoAvisa()
+    Public Sub FotometroConectaDesconectaYSinDispositivoAvisa()
         Ui.Arrancar()
         Ui.Mensajes.Clear()
         Ui.Ejecutar(Sub()
@@ -63,7 +63,7 @@ Public Class DispositivosTests
     End Sub
 
     <Fact>
-    Public Sub J9_MedidaUnicaAplicaAByDistancia()
+    Public Sub MedidaUnicaAplicaAByDistancia()
         Banco()
         Dim Medir = Function(A As String, B As String, Distancia As Decimal) Ui.Leer(Function()
                                                                                        With Ui.Principal
@@ -89,7 +89,7 @@ Public Class DispositivosTests
     End Sub
 
     <Fact>
-    Public Sub J10_ModoContinuoMideCadaMedioSegundoYPara()
+    Public Sub ModoContinuoMideCadaMedioSegundoYPara()
         Banco()
         Ui.Ejecutar(Sub()
                         Ui.Principal.lblUltimaMedidaTomada.Text = ""
@@ -107,7 +107,7 @@ Public Class DispositivosTests
     End Sub
 
     <Fact>
-    Public Sub J5_MesaConNumeroDeSerieNoAceptadoSeRechazaConColdstart()
+    Public Sub MesaConNumeroDeSerieNoAceptadoSeRechazaConColdstart()
         Ui.Arrancar()
         Ui.Mensajes.Clear()
         Ui.Ejecutar(Sub()
@@ -124,7 +124,7 @@ Public Class DispositivosTests
     End Sub
 
     <Fact>
-    Public Sub J6_RefrescarPuertosRellenaAmbasListas()
+    Public Sub RefrescarPuertosRellenaAmbasListas()
         Ui.Arrancar()
         Ui.Ejecutar(Sub()
                         With Ui.Principal
@@ -140,7 +140,7 @@ Public Class DispositivosTests
     End Sub
 
     <Fact>
-    Public Sub J7_ContinuarPideDispositivosOModoTest()
+    Public Sub ContinuarPideDispositivosOModoTest()
         Ui.Arrancar()
         Ui.Mensajes.Clear()
         Ui.Ejecutar(Sub()
@@ -170,7 +170,7 @@ Public Class DispositivosTests
     End Sub
 
     <Fact>
-    Public Sub J8_ColdstartReiniciaYVuelveAHabilitar()
+    Public Sub ColdstartReiniciaYVuelveAHabilitar()
         Banco()
         Ui.Ejecutar(Sub()
                         Ui.Principal.btnDisabled.PerformClick()
@@ -183,7 +183,7 @@ Public Class DispositivosTests
     End Sub
 
     <Fact>
-    Public Sub J11_DeshabilitarYHabilitarLaMesa()
+    Public Sub DeshabilitarYHabilitarLaMesa()
         Banco()
         Ui.Ejecutar(Sub()
                         With Ui.Principal
@@ -201,7 +201,7 @@ Public Class DispositivosTests
     End Sub
 
     <Fact>
-    Public Sub J12_HomeLlevaLaMesaACero()
+    Public Sub HomeLlevaLaMesaACero()
         Banco()
         Ir(15)
         Ui.Ejecutar(Sub()
@@ -217,7 +217,7 @@ Public Class DispositivosTests
     End Sub
 
     <Fact>
-    Public Sub J13_PosicionarEnElAnguloDelMando()
+    Public Sub PosicionarEnElAnguloDelMando()
         Banco()
         Ui.Ejecutar(Sub()
                         With Ui.Principal
@@ -234,7 +234,7 @@ Public Class DispositivosTests
     End Sub
 
     <Fact>
-    Public Sub J14_PasosPorTag()
+    Public Sub PasosPorTag()
         Banco()
         Ir(10)
         Dim Esperado = 10D
@@ -271,14 +271,14 @@ Public Class DispositivosTests
     End Function
 
     <Fact>
-    Public Sub J15_JogAvanzarYRetrocederHastaParar()
+    Public Sub JogAvanzarYRetrocederHastaParar()
         Banco()
         Assert.InRange(Jog(Function() Ui.Principal.btnAvanzarMjog), 5D, 60D)
         Assert.InRange(Jog(Function() Ui.Principal.btnRetrocederMJog), -60D, -5D)
     End Sub
 
     <Fact>
-    Public Sub J16_CeroRelativoYCeroFisico()
+    Public Sub CeroRelativoYCeroFisico()
         Banco()
         Ir(30)
         Ui.Respuestas.Enqueue(DialogResult.Yes)
@@ -306,7 +306,7 @@ Public Class DispositivosTests
     End Sub
 
     <Fact>
-    Public Sub J17_ActualizarEstadoDeLaMesa()
+    Public Sub ActualizarEstadoDeLaMesa()
         Banco()
         Ir(12)
         Ui.Ejecutar(Sub()

@@ -89,7 +89,7 @@ Public Class InformePdfTests
         For Each t In {"Informe de la linterna", "Test Vertical", "Resultados Inicio", "Divergencia:", "Resultados Colorimetría:", "Pag. 2/2"}
             Assert.Contains(t, Boton(1))
         Next
-        ' The saves of J34 write the same report: of all tests, or of the checked curve of the tab shown.
+        ' Both saves write the same report: of all tests, or of the checked curve of the tab shown.
         Assert.Equal("Datos guardados con éxito.", HacerPdf(Path.Combine(Carpeta, "todos"), Function() Ui.Principal.GuardarResultadosTodosToolStripMenuItem))
         Assert.Equal(2, Paginas(Path.Combine(Carpeta, "todos.pdf")).Length)
         Assert.Equal("Datos guardados con éxito.", HacerPdf(Path.Combine(Carpeta, "uno"), Function() Ui.Principal.GuardarResultadosToolStripMenuItem))

@@ -4,7 +4,7 @@ Imports System.Threading
 Imports System.Windows.Forms.DataVisualization.Charting
 
 ''' <summary>
-''' Results and files (J2, J3, J25-J31, J33-J35). Resultados.tst was written by the program's own
+''' Results and files. Resultados.tst was written by the program's own
 ''' Guardar tests after a horizontal test of 2 turns of 5 readings against the device stand-ins;
 ''' each test starts the program, continues in test mode and recovers it with Recuperar tests.
 ''' </summary>
