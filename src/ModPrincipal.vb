@@ -33,22 +33,22 @@ Module ModPrincipal
         ' Comprobar los datos
         With frmMain
             ' At most eight fields are counted, so a Byte cannot overflow.
-            Dim mvarNumParam As Byte = 0
-            If .txtNumSerie.Text.Length = 0 Then mvarNumParam += 1
-            If .txtTemperatura.TextLength = 0 Then mvarNumParam += 1
-            If .txtModelo.TextLength = 0 Then mvarNumParam += 1
-            If .txtTension.TextLength = 0 Then mvarNumParam += 1
-            If .txtColor.TextLength = 0 Then mvarNumParam += 1
-            If .txtCorriente.TextLength = 0 Then mvarNumParam += 1
-            If .txtPotencia.TextLength = 0 Then mvarNumParam += 1
-            If .txtUsuario.TextLength = 0 Then mvarNumParam += 1
+            Dim NumCamposVacios As Byte = 0
+            If .txtNumSerie.Text.Length = 0 Then NumCamposVacios += 1
+            If .txtTemperatura.TextLength = 0 Then NumCamposVacios += 1
+            If .txtModelo.TextLength = 0 Then NumCamposVacios += 1
+            If .txtTension.TextLength = 0 Then NumCamposVacios += 1
+            If .txtColor.TextLength = 0 Then NumCamposVacios += 1
+            If .txtCorriente.TextLength = 0 Then NumCamposVacios += 1
+            If .txtPotencia.TextLength = 0 Then NumCamposVacios += 1
+            If .txtUsuario.TextLength = 0 Then NumCamposVacios += 1
 
-            If mvarNumParam = 0 Then
+            If NumCamposVacios = 0 Then
                 ' No faltan parámetros por rellenar
                 Return True
             Else
                 ' Hay parámetros que no se han rellenado
-                If MsgBox("Faltan " & CStr(mvarNumParam) & " campos por rellenar." & vbCrLf & "¿Desea continuar de todas maneras?", MsgBoxStyle.YesNo, "Datos del test") = MsgBoxResult.No Then
+                If MsgBox("Faltan " & CStr(NumCamposVacios) & " campos por rellenar." & vbCrLf & "¿Desea continuar de todas maneras?", MsgBoxStyle.YesNo, "Datos del test") = MsgBoxResult.No Then
                     Return False
                 Else
                     Return True

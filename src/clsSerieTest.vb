@@ -61,48 +61,47 @@ Public Class clsSerieTest
     End Sub
 
     ''' <summary>
-    ''' Copies this instance into the argument: the parameter named Source is the destination. The
-    ''' arrays get fresh copies, so later additions to either object do not affect the other.
-    ''' lstPuntos, NombreTest, A, B and Observaciones are not copied. An exception leaves a partial
-    ''' copy and is only written to the console.
+    ''' Copies this instance into Destino. The arrays get fresh copies, so later additions to
+    ''' either object do not affect the other. lstPuntos, NombreTest, A, B and Observaciones are not
+    ''' copied. An exception leaves a partial copy and is only written to the console.
     ''' </summary>
-    Public Sub Copiar(ByRef Source As clsSerieTest)
+    Public Sub Copiar(ByRef Destino As clsSerieTest)
         Try
             'Datos del test.
-            Source.NumVueltasTest = Me.NumVueltasTest
-            ReDim Source.MedidasIluminancia(Me.MedidasIluminancia.Count - 1)
-            ReDim Source.MedidasAngulos(Me.MedidasAngulos.Count - 1)
-            Array.Copy(Me.MedidasIluminancia, Source.MedidasIluminancia, Me.MedidasIluminancia.Count)
-            Array.Copy(Me.MedidasAngulos, Source.MedidasAngulos, Me.MedidasAngulos.Count)
-            Source.HoraInicioVuelta = Me.HoraInicioVuelta
-            Source.HoraFinVuelta = Me.HoraFinVuelta
+            Destino.NumVueltasTest = Me.NumVueltasTest
+            ReDim Destino.MedidasIluminancia(Me.MedidasIluminancia.Count - 1)
+            ReDim Destino.MedidasAngulos(Me.MedidasAngulos.Count - 1)
+            Array.Copy(Me.MedidasIluminancia, Destino.MedidasIluminancia, Me.MedidasIluminancia.Count)
+            Array.Copy(Me.MedidasAngulos, Destino.MedidasAngulos, Me.MedidasAngulos.Count)
+            Destino.HoraInicioVuelta = Me.HoraInicioVuelta
+            Destino.HoraFinVuelta = Me.HoraFinVuelta
             'Datos previos al test.
-            Source.ModeloLinterna = Me.ModeloLinterna
-            Source.NumeroDeSerie = Me.NumeroDeSerie
-            Source.Color = Me.Color
-            Source.Potencia = Me.Potencia
-            Source.Tension = Me.Tension
-            Source.Corriente = Me.Corriente
-            Source.FechaInicio = Me.FechaInicio
-            Source.Usuario = Me.Usuario
-            Source.NombreFichero = Me.NombreFichero
-            Source.Temperatura = Me.Temperatura
-            Source.NombreDeLaSerie = Me.NombreDeLaSerie
-            Source.Distancia = Me.Distancia
+            Destino.ModeloLinterna = Me.ModeloLinterna
+            Destino.NumeroDeSerie = Me.NumeroDeSerie
+            Destino.Color = Me.Color
+            Destino.Potencia = Me.Potencia
+            Destino.Tension = Me.Tension
+            Destino.Corriente = Me.Corriente
+            Destino.FechaInicio = Me.FechaInicio
+            Destino.Usuario = Me.Usuario
+            Destino.NombreFichero = Me.NombreFichero
+            Destino.Temperatura = Me.Temperatura
+            Destino.NombreDeLaSerie = Me.NombreDeLaSerie
+            Destino.Distancia = Me.Distancia
             'Resultados del test.
-            Source.NumVueltasTest = Me.NumVueltasTest
-            Source.Maximo = Me.Maximo
-            Source.Minimo = Me.Minimo
-            Source.Media = Me.Media
-            Source.Mediana = Me.Mediana
-            Source.Percentil10 = Me.Percentil10
-            Source.DesviacionTipica = Me.DesviacionTipica
-            Source.AnguloDelMaximo = Me.AnguloDelMaximo
-            Source.AnguloDelMinimo = Me.AnguloDelMinimo
-            Source.Divergencia = Me.Divergencia
-            Source.PtoDiv_1 = Me.PtoDiv_1
-            Source.PtoDiv_2 = Me.PtoDiv_2
-            Source.GraficaResumen = Me.GraficaResumen
+            Destino.NumVueltasTest = Me.NumVueltasTest
+            Destino.Maximo = Me.Maximo
+            Destino.Minimo = Me.Minimo
+            Destino.Media = Me.Media
+            Destino.Mediana = Me.Mediana
+            Destino.Percentil10 = Me.Percentil10
+            Destino.DesviacionTipica = Me.DesviacionTipica
+            Destino.AnguloDelMaximo = Me.AnguloDelMaximo
+            Destino.AnguloDelMinimo = Me.AnguloDelMinimo
+            Destino.Divergencia = Me.Divergencia
+            Destino.PtoDiv_1 = Me.PtoDiv_1
+            Destino.PtoDiv_2 = Me.PtoDiv_2
+            Destino.GraficaResumen = Me.GraficaResumen
         Catch ex As Exception
             Console.WriteLine("Error en clsSerieTest, Copiar. Error: " & ex.Message)
         End Try
@@ -165,13 +164,13 @@ Public Class clsSerieTest
             ' run. Only the illuminance array is trimmed here. Running it a second time would drop
             ' a real reading.
             ReDim Preserve MedidasIluminancia(0 To MedidasIluminancia.Length - 2)
-            Calculo_RestultadosTest()
+            Calculo_ResultadosTest()
         Catch ex As Exception
             Console.WriteLine("Error en EjecutarAnalisisTest. Error: " & ex.Message)
         End Try
     End Sub
 
-    Public Sub Calculo_RestultadosTest()
+    Public Sub Calculo_ResultadosTest()
         Try
             'Datos calculados.
             If MedidasIluminancia.Count > 0 Then
@@ -191,7 +190,7 @@ Public Class clsSerieTest
             End If
 
         Catch ex As Exception
-            Console.WriteLine("Error en Calculo_RestultadosTest. Error: " & ex.Message)
+            Console.WriteLine("Error en Calculo_ResultadosTest. Error: " & ex.Message)
         End Try
     End Sub
 
@@ -222,7 +221,7 @@ Public Class clsSerieTest
     Public Sub VisualizarDatosTest_Previsualizacion(ByVal EstadoIn As Integer)
         Dim seriePrev As Series
         Dim Chart_Visualizar As Chart
-        Dim Indice As Integer
+        Dim Indice As MarkerStyle
 
         Try
             'Comprobar si ya existe la serie.
@@ -256,9 +255,9 @@ Public Class clsSerieTest
                 seriePrev.ShadowColor = System.Drawing.Color.LightGray
                 seriePrev.ShadowOffset = 1
 
-                Indice = 0
+                Indice = MarkerStyle.None
                 If frmMain.MostrarPuntosToolStripMenuItem.Checked = True Then
-                    Indice = 2
+                    Indice = MarkerStyle.Circle
                 End If
                 seriePrev.MarkerStyle = Indice
 
@@ -304,7 +303,7 @@ Public Class clsSerieTest
     Public Sub VisualizarDatosTest()
         Dim optTest As Series
         Dim Chart_Visualizar As Chart
-        Dim Indice As Integer
+        Dim Indice As MarkerStyle
         Dim AnguloTemp As Double
         Dim MinAngVert As Double = 1000000
         Dim MaxAngVert As Double = -1000000
@@ -340,9 +339,9 @@ Public Class clsSerieTest
             optTest.ShadowColor = System.Drawing.Color.LightGray
             optTest.ShadowOffset = 1
 
-            Indice = 0
+            Indice = MarkerStyle.None
             If frmMain.MostrarPuntosToolStripMenuItem.Checked = True Then
-                Indice = 2
+                Indice = MarkerStyle.Circle
             End If
             ' This assignment sets the final marker style and overrides the one chosen above.
             optTest.MarkerStyle = Indice

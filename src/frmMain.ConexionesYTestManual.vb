@@ -230,7 +230,7 @@ L0:
     Private Sub btnContinuar_Click(sender As Object, e As EventArgs) Handles btnContinuar.Click
         Try
             If chkModoTest.Checked = True Then
-                CTE_MODO_TEST = True
+                mvarModoTest = True
 
                 ' Test mode runs without hardware, so an open connection is closed first through
                 ' the connect handlers, only when the button reads "Desconectar" and the port is
@@ -249,7 +249,7 @@ L0:
                 Dim NuevoTexto As String = Me.Text.Replace("Sybevio ", "").Replace(" - MODO TEST", "")
                 Me.Text = "Sybevio " + NuevoTexto + " - MODO TEST"
             Else
-                CTE_MODO_TEST = False
+                mvarModoTest = False
                 'si no esta en modo prueba
                 'Debemos tener los dos dispositivos conectados:
                 Habilitar_Controles_ModoTest(True)

@@ -127,7 +127,7 @@ Partial Public Class frmMain
                 End If
             End If
 
-            MiFilaSeleccionada = Detectar_IndiceFila_Seleccionado_Grid("", Nothing)
+            MiFilaSeleccionada = Detectar_IndiceSerie_Seleccionada("", Nothing)
 
             ' Only exactly one visible series can be exported. -1 means none is visible and -2
             ' means several are.
@@ -199,13 +199,13 @@ Partial Public Class frmMain
         Dim mifichero As String
 
         ' Slot 0 is chartTest, slots 1 to 3 are ChartVertical1 to ChartVertical3.
-        ' Detectar_IndiceFila_Seleccionado_Grid_TodosTest fills them and the two name lists.
+        ' Detectar_IndiceSerie_Seleccionada_TodosTest fills them and the two name lists.
         Dim mvarVectorIndexGraficas() As Integer = {-1000, -1000, -1000, -1000}
         Dim strVertSinTitulo As String = ""
         Dim strVertVariasSeries As String = ""
 
         Try
-            Detectar_IndiceFila_Seleccionado_Grid_TodosTest(strVertSinTitulo, strVertVariasSeries, mvarVectorIndexGraficas, True)
+            Detectar_IndiceSerie_Seleccionada_TodosTest(strVertSinTitulo, strVertVariasSeries, mvarVectorIndexGraficas, True)
 
             If strVertSinTitulo <> "" Then
                 MsgBox("No se puede guardar los resultados. No hay ninguna gráfica visible en los Tests: " & strVertSinTitulo, MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
@@ -489,7 +489,7 @@ Partial Public Class frmMain
             ' acts.
             If sender.checked = True Then 'no voy por el valor
                 'Llamar a una funcion que grafique el resultado
-                miFila = Detectar_IndiceFila_Seleccionado_Grid("", Nothing)
+                miFila = Detectar_IndiceSerie_Seleccionada("", Nothing)
                 If miFila <> -1 And miFila <> -2 Then
                     Graficar_Resultado_Resumen(miFila)
                 End If

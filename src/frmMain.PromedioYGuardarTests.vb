@@ -26,7 +26,7 @@ Partial Public Class frmMain
             Dim NumPuntosMinimo As Integer 'determinará sobre que vector se aplica el promedio (habra varias series con el mismo numerodepuntos, pero seleccionamos la primera)
             Dim TieneMinimo As Boolean = True
 
-            If Detectar_IndiceFila_Seleccionado_Grid("", Nothing) = -1 Then
+            If Detectar_IndiceSerie_Seleccionada("", Nothing) = -1 Then
                 MsgBox("No hay ninguna serie seleccionada. No se puede hacer el promedio.", MsgBoxStyle.Information)
                 Exit Sub
             End If
@@ -96,7 +96,7 @@ Partial Public Class frmMain
             SeriePromedio.Inicializar_ResultadosTest()
             ' Runs after the averaging loop so the statistics shown below come from the averaged
             ' illuminance.
-            SeriePromedio.Calculo_RestultadosTest()
+            SeriePromedio.Calculo_ResultadosTest()
 
 
             ' Keeps a copy per plane (0 H0, 1 to 3 V1 to V3), and btnExportarPromedio_Click checks
@@ -428,7 +428,7 @@ Partial Public Class frmMain
 
 
             'Recogemos la cadena de controles correspondiente a la divergencia vertical (V1, V2 o V3)
-            CadenaSalida &= "%%*%%" & Extrater_Cadenas_Controles_DivergenciaVertical_ParaTest()
+            CadenaSalida &= "%%*%%" & Extraer_Cadenas_Controles_DivergenciaVertical_ParaTest()
 
 
             ' An existing file is overwritten, and StreamWriter writes UTF-8 by default.
@@ -446,7 +446,7 @@ Partial Public Class frmMain
 
 
     End Function
-    Private Function Extrater_Cadenas_Controles_DivergenciaVertical_ParaTest() As String
+    Private Function Extraer_Cadenas_Controles_DivergenciaVertical_ParaTest() As String
         Try
 
             Dim CadenaControles As String = ""
@@ -474,9 +474,9 @@ Partial Public Class frmMain
                 ' culture.
                 CadenaControles &= linea & "#;#"
             Next
-            Extrater_Cadenas_Controles_DivergenciaVertical_ParaTest = CadenaControles
+            Extraer_Cadenas_Controles_DivergenciaVertical_ParaTest = CadenaControles
         Catch ex As Exception
-            Extrater_Cadenas_Controles_DivergenciaVertical_ParaTest = ""
+            Extraer_Cadenas_Controles_DivergenciaVertical_ParaTest = ""
         End Try
     End Function
 #End Region

@@ -68,12 +68,12 @@ Partial Public Class frmMain
 
                     'Ha hecho click en el X o aspa, para borrar los datos del grid y la serie en el chart:
                 ElseIf dgvResultados.Columns("cBorrar").Index = e.ColumnIndex Then
-                    Dim IndiceFilaChart As Integer
+                    Dim IndiceFilaGrid As Integer
                     Dim NombreCurva As String
                     Dim IndexCurvaChart As Integer
 
-                    IndiceFilaChart = e.RowIndex
-                    NombreCurva = dgvResultados("cNombre", IndiceFilaChart).Value
+                    IndiceFilaGrid = e.RowIndex
+                    NombreCurva = dgvResultados("cNombre", IndiceFilaGrid).Value
                     ' IndexOf returns -1 when no series has this name.
                     IndexCurvaChart = Chart_Actual.Series.IndexOf(NombreCurva)   'Si hay una serie con EL MISMO NOMBRE en el chart, se borra. Si existe.
                     Dim RespuestaUsuario As MsgBoxResult
@@ -85,7 +85,7 @@ Partial Public Class frmMain
                             ' The chart series, the grid row and VectorDeTests are removed in
                             ' step, so VectorDeTests(i) keeps matching chart series i.
                             Chart_Actual.Series.RemoveAt(IndexCurvaChart)
-                            dgvResultados.Rows.RemoveAt(IndiceFilaChart)
+                            dgvResultados.Rows.RemoveAt(IndiceFilaGrid)
 
                             'Elimino también de los vectores de tests:
                             If IndexCurvaChart < VectorDeTests.Count - 1 Then Array.Copy(VectorDeTests, IndexCurvaChart + 1, VectorDeTests, IndexCurvaChart, VectorDeTests.Count - 1 - (IndexCurvaChart + 1) + 1)
@@ -101,11 +101,11 @@ Partial Public Class frmMain
 
                 ElseIf dgvResultados.Columns("cNombre").Index = e.ColumnIndex Then
 
-                    Dim IndiceFilaChart As Integer
-                    IndiceFilaChart = e.RowIndex
+                    Dim IndiceFilaGrid As Integer
+                    IndiceFilaGrid = e.RowIndex
                     ' Stores the name the row had when its name cell was clicked, before any edit
                     ' of that cell.
-                    mvarNombreSeriePrevioAlCambio = dgvResultados("cNombre", IndiceFilaChart).Value
+                    mvarNombreSeriePrevioAlCambio = dgvResultados("cNombre", IndiceFilaGrid).Value
 
                 End If
             End If
@@ -132,14 +132,14 @@ Partial Public Class frmMain
 
                     'Si se ha puesto el check de ver la curva en el Grid, se cambia al tag visible=True en el Chart:
                     If dgvResultados.Rows(e.RowIndex).Cells("cVer").Value = True Then
-                        Dim ArgList As String
-                        ArgList = dgvResultados.Rows(e.RowIndex).Cells("cNombre").Value
-                        Chart_Actual.Series(ArgList).Enabled = True
+                        Dim NombreSerie As String
+                        NombreSerie = dgvResultados.Rows(e.RowIndex).Cells("cNombre").Value
+                        Chart_Actual.Series(NombreSerie).Enabled = True
 
                     Else
-                        Dim ArgList As String
-                        ArgList = dgvResultados.Rows(e.RowIndex).Cells("cNombre").Value
-                        Chart_Actual.Series(ArgList).Enabled = False
+                        Dim NombreSerie As String
+                        NombreSerie = dgvResultados.Rows(e.RowIndex).Cells("cNombre").Value
+                        Chart_Actual.Series(NombreSerie).Enabled = False
                     End If
 
                     ActivarResultados()
@@ -165,19 +165,19 @@ Partial Public Class frmMain
             ' (none checked) and -2 (several checked), so hidden tests add nothing to either
             ' message.
             Dim FilaSelTest() As Integer = {-1000, -1000, -1000, -1000}
-            Dim Mensaje1 As String = ""
-            Dim Mensaje2 As String = ""
-            ' Passing True keeps empty vertical tests out of Mensaje1, so only an empty horizontal
-            ' test blocks the PDF at this point.
-            Detectar_IndiceFila_Seleccionado_Grid_TodosTest(Mensaje1, Mensaje2, FilaSelTest, True)
+            Dim TestsSinCurva As String = ""
+            Dim TestsVariasCurvas As String = ""
+            ' Passing True keeps empty vertical tests out of TestsSinCurva, so only an empty
+            ' horizontal test blocks the PDF at this point.
+            Detectar_IndiceSerie_Seleccionada_TodosTest(TestsSinCurva, TestsVariasCurvas, FilaSelTest, True)
 
-            If Mensaje1 <> "" Then
-                MsgBox("No se puede realizar el PDF. No hay ninguna gráfica visible en los Tests: " & Mensaje1, MsgBoxStyle.Information)
+            If TestsSinCurva <> "" Then
+                MsgBox("No se puede realizar el PDF. No hay ninguna gráfica visible en los Tests: " & TestsSinCurva, MsgBoxStyle.Information)
                 Exit Sub
             End If
 
-            If (Mensaje2 <> "") Then
-                MsgBox("No se puede realizar el PDF. Hay varias gráficas visibles en los Tests: " & Mensaje2, MsgBoxStyle.Information)
+            If (TestsVariasCurvas <> "") Then
+                MsgBox("No se puede realizar el PDF. Hay varias gráficas visibles en los Tests: " & TestsVariasCurvas, MsgBoxStyle.Information)
                 Exit Sub
             End If
 
@@ -201,7 +201,7 @@ Partial Public Class frmMain
                     txtFichero.Text = IO.Path.GetFileName(NombreFichero)
                     ' Slot 0 holds the horizontal chart's series index and slots 1 to 3 hold the
                     ' vertical charts' indices. Negative slots are skipped.
-                    Call ModPDFv2.CrearPDF(NombreFichero, FilaSelTest)
+                    Call ModPDF.CrearPDF(NombreFichero, FilaSelTest)
                 End If
             End If
 
@@ -218,17 +218,17 @@ Partial Public Class frmMain
     Private Sub btnHacerCSVSerieActiva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHacerCSVSerieActiva.Click
         Try
             Dim FilaSelTest() As Integer = {-1000, -1000, -1000, -1000}
-            Dim Mensaje1 As String = ""
-            Dim Mensaje2 As String = ""
-            Detectar_IndiceFila_Seleccionado_Grid_TodosTest(Mensaje1, Mensaje2, FilaSelTest, True)
+            Dim TestsSinCurva As String = ""
+            Dim TestsVariasCurvas As String = ""
+            Detectar_IndiceSerie_Seleccionada_TodosTest(TestsSinCurva, TestsVariasCurvas, FilaSelTest, True)
 
-            If (Mensaje1 <> "") Then
-                MsgBox("No se puede exportar el CSV. No hay ninguna gráfica visible en los Tests: " & Mensaje1, MsgBoxStyle.Information)
+            If (TestsSinCurva <> "") Then
+                MsgBox("No se puede exportar el CSV. No hay ninguna gráfica visible en los Tests: " & TestsSinCurva, MsgBoxStyle.Information)
                 Exit Sub
             End If
 
-            If (Mensaje2 <> "") Then
-                MsgBox("No se puede exportar el CSV. Hay varias gráficas visibles en los Tests: " & Mensaje2, MsgBoxStyle.Information)
+            If (TestsVariasCurvas <> "") Then
+                MsgBox("No se puede exportar el CSV. Hay varias gráficas visibles en los Tests: " & TestsVariasCurvas, MsgBoxStyle.Information)
                 Exit Sub
             End If
 
@@ -307,12 +307,12 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Despite its name, this returns an index into the Series of ChartIn, not a grid row. It
-    ''' returns -1 when no checked row matches the test type and -2 when several do. With exactly
-    ''' one match it returns IndexOf of that name, which is itself -1 if the chart has no such
-    ''' series. After an exception it returns 0, the Integer default.
+    ''' Returns an index into the Series of ChartIn, not a grid row. It returns -1 when no checked
+    ''' row matches the test type and -2 when several do. With exactly one match it returns IndexOf
+    ''' of that name, which is itself -1 if the chart has no such series. After an exception it
+    ''' returns 0, the Integer default.
     ''' </summary>
-    Private Function Detectar_IndiceFila_Seleccionado_Grid(Optional ByVal ModoTest As String = "", Optional ByVal ChartIn As Chart = Nothing) As Integer
+    Private Function Detectar_IndiceSerie_Seleccionada(Optional ByVal ModoTest As String = "", Optional ByVal ChartIn As Chart = Nothing) As Integer
         'Devuelve -1, si no hay ninguna fila seleccionada (todos los checks desactivados.
         'Devuelve -2, si hay mas de UNA fila seleccionada (mas de un check activado).
 
@@ -365,13 +365,13 @@ Partial Public Class frmMain
             End If
 
             If Contador > 1 Then
-                Detectar_IndiceFila_Seleccionado_Grid = -2
+                Detectar_IndiceSerie_Seleccionada = -2
 
             ElseIf Contador = 0 Then
-                Detectar_IndiceFila_Seleccionado_Grid = -1
+                Detectar_IndiceSerie_Seleccionada = -1
 
             Else
-                Detectar_IndiceFila_Seleccionado_Grid = Resultado
+                Detectar_IndiceSerie_Seleccionada = Resultado
             End If
 
         Catch ex As Exception
@@ -382,55 +382,56 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Fills FilaSelTest only for visible tabs, and the other slots keep the caller's value.
-    ''' Mensaje1 collects tests with no checked curve, and Mensaje2 collects tests with several.
+    ''' TestsSinCurva collects tests with no checked curve, and TestsVariasCurvas collects tests
+    ''' with several.
     ''' Example: horizontal plus one vertical with several checks gives "Horz., Vert.
     ''' &lt;angle&gt;".
     ''' </summary>
-    Private Sub Detectar_IndiceFila_Seleccionado_Grid_TodosTest(ByRef Mensaje1 As String, _
-                        ByRef Mensaje2 As String, ByRef FilaSelTest() As Integer, Optional ByVal SePermiten_TestsVacios_Verticales As Boolean = True)
+    Private Sub Detectar_IndiceSerie_Seleccionada_TodosTest(ByRef TestsSinCurva As String, _
+                        ByRef TestsVariasCurvas As String, ByRef FilaSelTest() As Integer, Optional ByVal SePermiten_TestsVacios_Verticales As Boolean = True)
         Try
 
             If sTabHorizontal.Visible Then
-                FilaSelTest(0) = Detectar_IndiceFila_Seleccionado_Grid("Horz.", chartTest)
+                FilaSelTest(0) = Detectar_IndiceSerie_Seleccionada("Horz.", chartTest)
             End If
 
             If sTabVertical.Visible Then
-                FilaSelTest(1) = Detectar_IndiceFila_Seleccionado_Grid("Vert. " & _
+                FilaSelTest(1) = Detectar_IndiceSerie_Seleccionada("Vert. " & _
                         mvarVectorAngulosTestVertical(0), ChartVertical1)
-                FilaSelTest(2) = Detectar_IndiceFila_Seleccionado_Grid("Vert. " & _
+                FilaSelTest(2) = Detectar_IndiceSerie_Seleccionada("Vert. " & _
                         mvarVectorAngulosTestVertical(1), ChartVertical2)
-                FilaSelTest(3) = Detectar_IndiceFila_Seleccionado_Grid("Vert. " & _
+                FilaSelTest(3) = Detectar_IndiceSerie_Seleccionada("Vert. " & _
                         mvarVectorAngulosTestVertical(2), ChartVertical3)
             End If
 
             For i As Integer = 0 To 3
                 If FilaSelTest(i) = -1 Then
                     If i = 0 Then
-                        Mensaje1 = Mensaje1 & "Horz."
+                        TestsSinCurva = TestsSinCurva & "Horz."
                     Else
                         If Not SePermiten_TestsVacios_Verticales Then
-                            Mensaje1 = Mensaje1 & ", Vert. " & mvarVectorAngulosTestVertical(i - 1)
+                            TestsSinCurva = TestsSinCurva & ", Vert. " & mvarVectorAngulosTestVertical(i - 1)
                         End If
                     End If
                 End If
 
                 If FilaSelTest(i) = -2 Then
                     If i = 0 Then
-                        Mensaje2 = Mensaje2 & "Horz."
+                        TestsVariasCurvas = TestsVariasCurvas & "Horz."
                     Else
-                        Mensaje2 = Mensaje2 & ", Vert. " & mvarVectorAngulosTestVertical(i - 1)
+                        TestsVariasCurvas = TestsVariasCurvas & ", Vert. " & mvarVectorAngulosTestVertical(i - 1)
                     End If
                 End If
             Next i
 
             ' Vertical entries always start with ", ". When there is no horizontal entry, this
             ' drops the leading comma but leaves the space that followed it.
-            If Mid(Mensaje1, 1, 1) = "," Then
-                Mensaje1 = Mid(Mensaje1, 2, Mensaje1.Length)
+            If Mid(TestsSinCurva, 1, 1) = "," Then
+                TestsSinCurva = Mid(TestsSinCurva, 2, TestsSinCurva.Length)
             End If
 
-            If Mid(Mensaje2, 1, 1) = "," Then
-                Mensaje2 = Mid(Mensaje2, 2, Mensaje2.Length)
+            If Mid(TestsVariasCurvas, 1, 1) = "," Then
+                TestsVariasCurvas = Mid(TestsVariasCurvas, 2, TestsVariasCurvas.Length)
             End If
 
         Catch ex As Exception

@@ -227,9 +227,9 @@ Partial Public Class frmMain
                 End If
 
                 '---------------------
-                If S310_ESTADO.Hay_DiscrepanciaRamEproom = Estado_SINO.SI Then
+                If S310_ESTADO.Hay_DiscrepanciaRamEeprom = Estado_SINO.SI Then
                     lblInfoActual.Text = lblInfoActual.Text & "Discrepancia con EEPROM: SI" & vbCrLf
-                ElseIf S310_ESTADO.Hay_DiscrepanciaRamEproom = Estado_SINO.NO Then
+                ElseIf S310_ESTADO.Hay_DiscrepanciaRamEeprom = Estado_SINO.NO Then
                     lblInfoActual.Text = lblInfoActual.Text & "Discrepancia con EEPROM: NO" & vbCrLf
                 Else
                     lblInfoActual.Text = lblInfoActual.Text & "Discrepancia con EEPROM: --" & vbCrLf

@@ -21,13 +21,13 @@ Imports System.Runtime.InteropServices
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Public Sub AnyadirSerieAlGrid(ByVal Serie As clsSerieTest, Optional ByVal EsSeriePromdio As Boolean = False)
+    Public Sub AnyadirSerieAlGrid(ByVal Serie As clsSerieTest, Optional ByVal EsSeriePromedio As Boolean = False)
 
         Try
             Dim PosicionFila As Integer 'LAS FILAS SE IRAN AÑADIENDO SECUENCIALMENTE
 
             ' A mean series is not analysed again; only its display step runs.
-            If EsSeriePromdio = False Then
+            If EsSeriePromedio = False Then
                 lblProgresoTest.Text = "Analizando " & Serie.NombreDeLaSerie
                 Call Serie.EjecutarAnalisisTest()
             End If
@@ -79,7 +79,7 @@ Partial Public Class frmMain
 
             Dim PosicionFila As Integer
 
-            PosicionFila = Detectar_IndiceFila_Seleccionado_Grid("", Nothing)
+            PosicionFila = Detectar_IndiceSerie_Seleccionada("", Nothing)
 
             ' A negative index means no single series is selected, so the summary panel is hidden
             ' and the chart gets -1.

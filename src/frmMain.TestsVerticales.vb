@@ -39,7 +39,7 @@ Partial Public Class frmMain
                 Next
 
                 'FILA SELECCIONADA
-                indexTestSeleccionado = Detectar_IndiceFila_Seleccionado_Grid("", Nothing)
+                indexTestSeleccionado = Detectar_IndiceSerie_Seleccionada("", Nothing)
                 ' With -1 or -2 from the row search, no summary chart is drawn.
                 If indexTestSeleccionado = -1 Or indexTestSeleccionado = -2 Then
                     Exit Sub
@@ -103,9 +103,9 @@ Partial Public Class frmMain
     Private Sub SuperTabControl1_SelectedTabChanged(sender As Object, e As SuperTabStripSelectedTabChangedEventArgs) Handles SuperTabControl1.SelectedTabChanged
         Try
 
-            ' While CTE_MODO_TEST is True, a test cannot be started and the turn count cannot be
+            ' While mvarModoTest is True, a test cannot be started and the turn count cannot be
             ' changed on any tab.
-            If CTE_MODO_TEST = False Then
+            If mvarModoTest = False Then
                 Me.btnEjecutarTest.Enabled = True
                 Me.nudNumVueltasXtest.Enabled = True
             Else

@@ -20,7 +20,7 @@ Partial Public Class frmMain
             Return cp
         End Get
     End Property
-    Private Sub lblTituloPanel_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblPanelInfo.MouseDown, picPanelInfo.MouseDown, pnlProgreso.MouseDown
+    Private Sub pnlProgreso_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblPanelInfo.MouseDown, picPanelInfo.MouseDown, pnlProgreso.MouseDown
         ReleaseCapture()
         ' The move message always goes to pnlProgreso, so pressing its label or picture also drags
         ' the panel. ReleaseCapture must come first, or the control keeps the mouse.
@@ -46,7 +46,7 @@ Partial Public Class frmMain
     Friend MODODEBUG As Boolean = False
     Private mvarMiTramaFicticia() As String = Nothing
 
-    Private CTE_MODO_TEST As Boolean = False
+    Private mvarModoTest As Boolean = False
 
     Private PosicionAbsolutaVsRelativa As Decimal = -1
     Private mvarNombreSeriePrevioAlCambio As String = ""
@@ -59,12 +59,12 @@ Partial Public Class frmMain
         Try
             Me.Text = "Sybevio " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Build
 
-            mvarVersionActual = 0
-            If mvarVersionActual = 0 Then
+            mvarVersionActual = enumDistribuidor.TELSAREX
+            If mvarVersionActual = enumDistribuidor.TELSAREX Then
                 pboxLogo.Image = My.Resources.LogoTELSAREX
-            ElseIf mvarVersionActual = 1 Then
+            ElseIf mvarVersionActual = enumDistribuidor.DORVERIA Then
                 pboxLogo.Image = My.Resources.logo_MARINA_GALNEZA_v2
-            ElseIf mvarVersionActual = 2 Then
+            ElseIf mvarVersionActual = enumDistribuidor.DALLETRA Then
                 pboxLogo.Image = My.Resources.Logo_Dalletra
             End If
 
@@ -604,9 +604,9 @@ Partial Public Class frmMain
     Public Delegate Sub InformarTestFinalizadoHabilitarControles_Delegate()
     Public invk_InformarTestFinalizadoHabilitarControles As InformarTestFinalizadoHabilitarControles_Delegate = New InformarTestFinalizadoHabilitarControles_Delegate(AddressOf InformarTestFinalizadoHabilitarControles)
 
-    Delegate Sub AnyadirSerieAlGrid_Delegate(ByVal a As clsSerieTest)
-    Public Invk_AnyadirSerieAlGrid As AnyadirSerieAlGrid_Delegate = New AnyadirSerieAlGrid_Delegate(Sub(a As clsSerieTest)
-                                                                                                        AnyadirSerieAlGrid(a, False)
+    Delegate Sub AnyadirSerieAlGrid_Delegate(ByVal Serie As clsSerieTest)
+    Public Invk_AnyadirSerieAlGrid As AnyadirSerieAlGrid_Delegate = New AnyadirSerieAlGrid_Delegate(Sub(Serie As clsSerieTest)
+                                                                                                        AnyadirSerieAlGrid(Serie, False)
                                                                                                     End Sub)
 
     ''' <summary>

@@ -39,7 +39,7 @@ Module mod_S310
         'BIT 7
         Public Rele_SeguridadActivado As Estado_SINO
         'BIT 8
-        Public Hay_DiscrepanciaRamEproom As Estado_SINO
+        Public Hay_DiscrepanciaRamEeprom As Estado_SINO
         'BIT 9
         Public Hay_SlotExpansion As Estado_SINO
         'BIT 10
@@ -113,11 +113,10 @@ Module mod_S310
     Public Sub Delay(ms As Integer)
         'Delay espera pasivo mientras se va refrescando la pantalla
         Try
-            Dim deadline As DateTime = Now
             ' Application.DoEvents lets other handlers run during the wait. A handler that sends a
             ' frame empties the input buffer this caller is waiting on. A value of zero or less
             ' returns at once.
-            deadline = Now.AddMilliseconds(ms)
+            Dim deadline As DateTime = Now.AddMilliseconds(ms)
             Do While Now < deadline
                 Application.DoEvents()
             Loop
@@ -236,10 +235,10 @@ ErrHandler:
 
         Try
             'Esperamos 50ms después de cada comando por si tiene retorno
-            Console.WriteLine(EnviarTramaStr_EsperarRespuesta("RS232T 2500", 50) & "")
+            Console.WriteLine(EnviarTramaStr_EsperarRespuesta("RS232T 2500", 50))
             ' The first two commands use whatever MAX_REINTENTOS currently holds: 1 before any
             ' configuration run, 3 after one.
-            Console.WriteLine(EnviarTramaStr_EsperarRespuesta("PROMPT 0", 50) & "")
+            Console.WriteLine(EnviarTramaStr_EsperarRespuesta("PROMPT 0", 50))
             ' Entries are sent in array order, exactly as written, including those that start with
             ' ";".
             Dim comandos() As String = {"OPTION H0000", "OPTION2 H0000", "DPWM 0", "DRVCNFG3 16", "DRVCNFG4 0", "FW 5.55", "PBALRES 0", "PRBASE 20", "PUNIT 11", "UID 0", "VUNIT 1", "ACCUNIT 0", "IN10MODE 0", "IN11MODE 0", "IN12MODE 0", "IN13MODE 0", "IN14MODE 0", "IN15MODE 0", "IN16MODE 0", "IN17MODE 0", "IN18MODE 0", "IN19MODE 0", "IN1MODE 12", "IN20MODE 0", "IN2MODE 0", "IN3MODE 0", "IN4MODE 0", "IN5MODE 0", "IN6MODE 0", "IN7MODE 0", "IN8MODE 0", "IN9MODE 0", "MDRV 0", "MKT 0.08", "MNAME FERTABLE", "MNUMBER 0", "MPITCH 32000", "MTYPE 1", "FBTYPE 0", "MIPEAK 13", "MSPEED 3000", "PGEARI 9000", "PGEARO 5", "PMODE 1", "VBUSBAL 1", "VBUSBOFFS 0", "VLIMN 3000", "VLIMP 3000", "ARHPD 0", "ARHPF 1000", "ARLP2 0", "ARLPD 0", "ARLPF 160", "IPEAKN 10", "IPEAKP 10", "MAXISETP 0", "MAXVSETP 0", "MICONT 3.2", "MTIME 16", "PVMAXN 1000", "PVMAXP 1000", "EXTPOS 0", "FBGEARI 1", "FBGEARO 1", "GEARMODE 0", "ACC 300", "ACCR 500", "ACTFAULT 0", ";ADC0 0", ";ADC1 0", ";ADC10 0", ";ADC11 0", ";ADC12 0", ";ADC13 0", ";ADC14 0", ";ADC15 0", ";ADC2 24", ";ADC3 69", ";ADC6 2260", ";ADC7 2270", ";ADC8 0", ";ADC9 0", ";ADDR 0", "AENA 0", "ALIAS FERTABLE", "AN11NR 0", "AN11RANGE 0", "AN1TRIG 0", "AN2TRIG 0", "ANCNFG 0", "ANDB 0", "ANHFACT1 100", "ANHFACT2 100", ";ANOFF1 0", ";ANOFF2 0", "ASMWAIT 100", "AUTOHOME 0", "AVZ1 1", "AVZ2 1", "BISSCNFG 0", "BQMODE 1", "BUILDRK 0", "BUILDRP 0", "BUSP0 0", "BUSP1 0", "BUSP2 0", "BUSP3 0", "BUSP4 0", "BUSP5 0", "BUSP6 0", "BUSP7 1", "BUSP8 0", "CBAUD 500", "CINPOS 0", "CLRWARN 0", "CMDDLY 0", "COGFILT 0.1", "COGMODE 0", "COGRED 0.1", "CPHASE 1", "DEC 300", "DECDIS 10", "DECR 500", "DECSTOP 10", "DENA 0", "DILIM 0", "DIR 21", "DIRIN 0", "DIROUT 0", "DNBAUD 125", "DNMACID 63", "DPRVAR1 0", "DPRVAR10 0", "DPRVAR11 0", "DPRVAR12 0", "DPRVAR13 0", "DPRVAR14 0", "DPRVAR15 0", "DPRVAR16 0", "DPRVAR2 0", "DPRVAR3 0", "DPRVAR4 0", "DPRVAR5 0", "DPRVAR6 0", "DPRVAR7 0", "DPRVAR8 0", "DPRVAR9 0", "DPV17 0", "DPV18 0", "DPV19 0", "DPV20 0", "DPV21 0", "DPV22 0", "DPV23 0", "DPV24 0", "DPV25 0", "DPV26 0", "DPV27 0", "DPV28 0", "DPV29 0", "DPV30 0", "DPV31 0", "DPV32 0", "DPV33 0", "DPV34 0", "DPV35 0", "DPV36 0", "DPV37 0", "DPV38 0", "DPV39 0", "DPV40 0", "DPV41 0", "DPV42 0", "DPV43 0", "DPV44 0", "DPV45 0", "DPV46 0", "DPV47 0", "DPV48 0", "DPV49 0", "DPV50 0", "DPV51 0", "DPV52 0", "DPV53 0", "DPV54 0", "DPV55 0", "DPV56 0", "DPV57 0", "DPV58 0", "DPV59 0", "DPV60 0", "DPV61 0", "DPV62 0", "DPV63 0", "DPV64 0", "DREF 32", "DRVCNFG 0", "DRVCNFG2 268435456", "ECATCSA 0", "EGEARI 1", "EGEARO 1", "EMRGTO 5000", "ENCIN 1024", "ENCLINES 1000", "ENCMODE 1", "ENCOUT 1024", "ENCPHASE 0", "ENCTO 2000", "ENCVON 0", "ENCZERO 0", "ENGAGE 0", "ERND 360000", "ERRCNFG 83894274", "ERRMASK 0", "ERRTIME 0", "ETHMODE 1", "EXTBRAKE 0", "EXTLATCH 0", "EXTWD 100", "FFTSW 0", "FHKP 12", "FHTN 300", "FILTMODE 1", "GEARFILT 4", "GEARI 1024", "GEARO 1", "GF 1", "GFTN 150", "GP 0.1", "GP2 0.1", "GPDELAY 0", "GPFFT 1", "GPFFTV 1", "GPFFV 1", "GPFFVDELAY 0", "GPS1 0", "GPS2 0", "GPTN 0", "GPTNTH1 0", "GPTNTH2 0", "GPTNTH3 0", "GU 0.1", "GUTN 1000", "GV 0.2", "GV2 0.2", "GVFR 1", "GVS1 0", "GVS2 0", "GVTN 6", "HALLDIR 0", "HALLENDIR 0", "HLIMIT1 0", "HLIMIT2 0", "HLIMIT3 0", "HWCNT 0", "I2TLIM 80", "ICMDVLIM 0", "IEXTT 0", "IEXTTLIM 0", "IN10TRIG 0", "IN11TRIG 0", "IN12TRIG 0", "IN13TRIG 0", "IN14TRIG 0", "IN15TRIG 0", "IN16TRIG 0", "IN17TRIG 0", "IN18TRIG 0", "IN19HCMD ECHO", "IN19LCMD ECHO", "IN19TRIG 0", "IN1HCMD ECHO", "IN1LCMD ECHO", "IN1TRIG 0", "IN20HCMD ECHO", "IN20LCMD ECHO", "IN20TRIG 0", "IN2HCMD ECHO", "IN2LCMD ECHO", "IN2PM 0", "IN2TRIG 0", "IN3HCMD ECHO", "IN3LCMD ECHO", "IN3TRIG 0", "IN4HCMD ECHO", "IN4LCMD ECHO", "IN4TRIG 0", "IN5TRIG 0", "IN6TRIG 0", "IN7TRIG 0", "IN8TRIG 0", "IN9TRIG 0", "INPT0 10", "INPT1 0", "INTERPOL 0", "IOLINK 0", "IQFILTK 0", "IQFILTTAU 200", "ISCALE1 20", "ISCALE2 20", "ISTFR 0", "IVTICK 2", "JRATIO 0", "KC 1", "KEYLOCK 0", "KTN 0.725", "MAXDIFF 2", "MAXSUMME 2121", "MAXTEMPE 75", "MAXTEMPH 80", "MAXTEMPM 322", "MBPDRVSTAT 0", "MBRAKE 0", "MCFW 1", "MCOSPHI 0.8", "MCTR 0", "MFR 50", "MIMR 2.5", "MINSUMME 270", "MJ 0.06", "ML 3.1", "MLGC 0.7", "MLGD 0.7", "MLGP 0.4", "MLGQ 9.3", "MPHASE 0", "MPHASE2 1000", "MPKD 10000", "MPKI 1000", "MPKP 600", "MPOLES 6", "MPR 500", "MPTIME 500", "MRESBW 600", "MRESPOLES 2", "MRS 1.83", "MSERIALNO 0", "MSG 0", "MSLBRAKE 8", "MTAB ", "MTANGLP 0", "MTR 150", "MUR 230", "MVANGLB 1500", "MVANGLF 20", "MVANGLMODE 0", "MVANGLP 20", "MVR 0", "NONBTB 1", "NREF 1", "NREFG 0", "NREFMT 0", "O10MODE 0", "O10TRIG 0", "O11MODE 0", "O11TRIG 0", "O12MODE 0", "O12TRIG 0", "O13MODE 0", "O13TRIG 0", "O14MODE 0", "O14TRIG 0", "O15MODE 0", "O15TRIG 0", "O16MODE 0", "O16TRIG 0", "O17MODE 0", "O17TRIG 0", "O18MODE 0", "O18TRIG 0", "O1MODE 7", "O1TRIG 0", "O2MODE 0", "O2TRIG 0", "O3MODE 0", "O3TRIG 0", "O4MODE 0", "O4TRIG 0", "O5MODE 0", "O5TRIG 0", "O6MODE 0", "O6TRIG 0", "O7MODE 0", "O7TRIG 0", "O8MODE 0", "O8TRIG 0", "O9MODE 0", "O9TRIG 0", "OPMODE 8", "OVRIDE 0", "P1 0", "P10 0", "P11 0", "P12 0", "P13 0", "P14 0", "P15 0", "P16 0", "P2 0", "P3 0", "P4 0", "P5 0", "P6 0", "P7 0", "P8 0", "P9 0", "PARCNFG 0", "PASSCNFG 0", ";PASSX 0", ";PASSXPLC 0", "PBALMAX 50", "PEINPOS 100", "PEMAX 262144", "PLLCOFFS 0", "PLLDOFFS 0", "PLLHUB 3", "PLLWOFFS 0", "POSCNFG 1", "PTARGOFFS 0", "PTBASE 4", "PTMIN 1667", "RDP 0", "RDPBIAS 10", "RDPBIAS2 10", "RDPCLAMP 0", "RDPKI 0", "RDPKP 0", "REFIP 5", "REFIP2 5", "REFLS 0", "REFMODE 0", "REFNOFFS 0", "RELTIME 0", "RESOLVER 1", "RESPHASE 0", ";RK 16388", "ROFFS 0", "ROFFSABS 0", "ROFFSSSI 0", "RUNIN 1", "SDLY 0", "SERCOFFS 0", "SERCSET 0", "SKIP1SP 0", "SKIP1W 0", "SKIP2SP 0", "SKIP2W 0", "SLACCMAX 31400", "SLEN 5", "SLIDK01 1", "SLIQK 1", "SLIQK1 0", "SLJSWITCH 500", "SLMODE 1", "SLTEMPM 0", "SLTSWITCH 200", "SRND 0", "SSIGRAY 0", "SSIINV 0", "SSIRESOL 0", "SSIREVOL 4", "SSIRXD 24", "SSITOUT 0", "STOPMODE 0", "SWCNFG 0", "SWE1 0", "SWE2 0", "SYNCSRC 0", "TBRAKE 100", "TBRAKE0 20", "TEMPMFILT 0", "TEN 0", "UCOMP 0", "UVLTMODE 0", "VBUSCNTMAX 25", "VBUSFACT 1", "VBUSLIM 90", "VBUSMIN 100", "VBUSRAMP 0", "VCOMM 3000", "VCTIME 24", "VEL0 5", "VINPOS 10", "VJOG 100", "VLO 0.5", "VMUL 1", "VOHPD 0.5", "VOHPF 0", "VOLPD 0", "VOSPD 3600", "VOSPDREF 0", "VOUTMAX 0.95", "VREF 1000", "VREF0 0.125", "VSCALE1 3000", "VSCALE2 3000", "VSTART 0.05", "VSTFR 0", "VWM 400", "WMASK 0", "WPOS 0", "WPOSE 0", "WPOSP 0", "WPOSX 0", "WSAMPL 0", "WSCNFG 0", "WSLOOP 5", "WSRED 1", "WSTIME 0", "WSTIME2 0", "WSTIME3 0"}
@@ -249,7 +248,7 @@ ErrHandler:
             MAX_REINTENTOS = 1
 
             For i As Integer = 0 To comandos.Length - 1
-                Console.WriteLine(EnviarTramaStr_EsperarRespuesta(comandos(i), 50) & "")
+                Console.WriteLine(EnviarTramaStr_EsperarRespuesta(comandos(i), 50))
             Next
 
             ' Every later command retries up to three times. The Catch sets the same value, so an
@@ -268,9 +267,9 @@ ErrHandler:
         Try
             ' This sequence assumes the configuration is already stored on the drive. The result
             ' of the NREF check is ignored.
-            Console.WriteLine(EnviarTramaStr_EsperarRespuesta("PROMPT 0", 5) & "")
-            Console.WriteLine(EnviarTramaStr_EsperarRespuesta("OPMODE 8", 10) & "")
-            Console.WriteLine(EnviarTramaStr_EsperarRespuesta("EN", 10) & "")
+            Console.WriteLine(EnviarTramaStr_EsperarRespuesta("PROMPT 0", 5))
+            Console.WriteLine(EnviarTramaStr_EsperarRespuesta("OPMODE 8", 10))
+            Console.WriteLine(EnviarTramaStr_EsperarRespuesta("EN", 10))
 
             'Configuracion de referencias absolutas
             S310_SetReferenciaHome(1)
@@ -375,7 +374,7 @@ ErrHandler:
             ' ERRCODE and STATCODE can open a modal question, so a status read can block here
             ' until the user answers.
             S310_Status()
-            S310_STRJSAT()
+            S310_TRJSTAT()
             S310_ErrorCodes()
             S310_StatCodes()
             S310_ActualizarEstadoIO()
@@ -448,9 +447,9 @@ ErrHandler:
                     End If
                     'BIT 8
                     If binario(8) = "1" Then
-                        S310_ESTADO.Hay_DiscrepanciaRamEproom = Estado_SINO.SI
+                        S310_ESTADO.Hay_DiscrepanciaRamEeprom = Estado_SINO.SI
                     Else
-                        S310_ESTADO.Hay_DiscrepanciaRamEproom = Estado_SINO.NO
+                        S310_ESTADO.Hay_DiscrepanciaRamEeprom = Estado_SINO.NO
                     End If
                     'BIT 9
                     If binario(9) = "1" Then
@@ -477,7 +476,7 @@ errorformato:
                 S310_ESTADO.Hay_HardwareReset = Estado_SINO.Indeterminado
                 S310_ESTADO.Hay_ConfiguracionAlterada = Estado_SINO.Indeterminado
                 S310_ESTADO.Rele_SeguridadActivado = Estado_SINO.Indeterminado
-                S310_ESTADO.Hay_DiscrepanciaRamEproom = Estado_SINO.Indeterminado
+                S310_ESTADO.Hay_DiscrepanciaRamEeprom = Estado_SINO.Indeterminado
                 S310_ESTADO.Hay_SlotExpansion = Estado_SINO.Indeterminado
                 S310_ESTADO.Hay_parametroRamModificado = Estado_SINO.Indeterminado
 
@@ -494,14 +493,14 @@ errorformato:
             S310_ESTADO.Hay_HardwareReset = Estado_SINO.Indeterminado
             S310_ESTADO.Hay_ConfiguracionAlterada = Estado_SINO.Indeterminado
             S310_ESTADO.Rele_SeguridadActivado = Estado_SINO.Indeterminado
-            S310_ESTADO.Hay_DiscrepanciaRamEproom = Estado_SINO.Indeterminado
+            S310_ESTADO.Hay_DiscrepanciaRamEeprom = Estado_SINO.Indeterminado
             S310_ESTADO.Hay_SlotExpansion = Estado_SINO.Indeterminado
             S310_ESTADO.Hay_parametroRamModificado = Estado_SINO.Indeterminado
         End Try
 
     End Sub
 
-    Public Sub S310_STRJSAT()
+    Public Sub S310_TRJSTAT()
         Try
             Dim ret As String = ""
 
@@ -594,8 +593,7 @@ errorformato:
     ''' result is returned as Object.
     ''' </summary>
     Public Function Is_hex(str_hex As Object)
-        Dim tmpout As Object = IsNumeric("&h" & str_hex)
-        Return tmpout
+        Return IsNumeric("&h" & str_hex)
     End Function
 
 
@@ -888,10 +886,10 @@ errorformato:
     Public Function S310_PosicionActualMesa() As Decimal
         Try
             Dim ret As String = ""
-            ' mult and posold are Static, so they keep their values between calls. posold starts
-            ' at 0, so the first reading after start-up is more than 3000 away from it (e.g.
-            ' 90000) and is read a second time before 90 is returned.
-            Static mult As Integer = 0
+            ' LecturasFallidas and posold are Static, so they keep their values between calls.
+            ' posold starts at 0, so the first reading after start-up is more than 3000 away from it
+            ' (e.g. 90000) and is read a second time before 90 is returned.
+            Static LecturasFallidas As Integer = 0
             Static posold As Decimal
 
             If frmMain.MODODEBUG Then
@@ -907,17 +905,17 @@ leer:
                 ' three failures of either kind in a row return -1.
                 If CDec(CDbl(ret) / 1000) > 360 Then
                     'Fuera de rango
-                    mult = mult + 1
-                    If mult < 3 Then
+                    LecturasFallidas = LecturasFallidas + 1
+                    If LecturasFallidas < 3 Then
                         GoTo leer
                     Else
                         'Llevamos 3 intentos erroneos, nos rendimos
-                        mult = 0
+                        LecturasFallidas = 0
                         Return -1
                     End If
                 ElseIf CDec(CDbl(ret) / 1000) = 360 Then
                     'No se han realizado acciones y estamos en la posicion de cero. Dejamos seguir
-                    mult = 0
+                    LecturasFallidas = 0
                     ' Exactly 360000 is returned as 0, and the reference is reset to 0 so the next
                     ' reading is compared against zero.
                     posold = 0
@@ -925,20 +923,20 @@ leer:
                 ElseIf Math.Abs(CDbl(ret) - posold) > 3000 Then
                     'Cambio muy grande, posiblemente error de lectura: guardamos pero aumentamos el contador
                     posold = CDec(ret)
-                    mult = mult + 1
+                    LecturasFallidas = LecturasFallidas + 1
                     GoTo leer
                 Else
                     'Valor bueno devolvemos y salimos
-                    mult = 0
+                    LecturasFallidas = 0
                     posold = CDec(ret)
                     Return CDbl(ret) / 1000
                 End If
             Else
-                mult = mult + 1
-                If mult < 3 Then
+                LecturasFallidas = LecturasFallidas + 1
+                If LecturasFallidas < 3 Then
                     GoTo leer
                 Else
-                    mult = 0
+                    LecturasFallidas = 0
                     Return -1
                 End If
             End If

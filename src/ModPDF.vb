@@ -6,8 +6,7 @@ Imports PdfSharp.Drawing
 ''' Builds the test report PDF from the state of frmMain. All positions are in PDF points on a
 ''' landscape A4 page, 842 wide and 595 high.
 ''' </summary>
-Module ModPDFv2
-    'PDFv2
+Module ModPDF
 
     Public Const Transp As Byte = 0
     ''' <summary>
@@ -112,14 +111,11 @@ Module ModPDFv2
                 Dim xDevTipica As String = " " & frmMain.dgvResultados.Item("cDesTip", FilaGrid).Value
                 Dim Observacion As String = frmMain.txtObservaciones.Text
                 'Page-1
-                Dim PDFPage1 As New PdfPage
-                PDFPage1 = PdfDoc.AddPage
+                Dim PDFPage1 As PdfPage = PdfDoc.AddPage
                 PDFPage1.Size = PageSize.A4
                 PDFPage1.Orientation = PageOrientation.Landscape
-                ' In landscape the code uses AlturaPage1 as the horizontal extent (842 points) and
-                ' AnchoPage1 as the vertical one (595 points).
-                Dim AlturaPage1 As Double = PDFPage1.Width
-                Dim AnchoPage1 As Double = PDFPage1.Height
+                Dim AnchoPagina1 As Double = PDFPage1.Width
+                Dim AltoPagina1 As Double = PDFPage1.Height
 
                 Dim AnchoGrafico As Integer = 610
                 Dim gfxHor As XGraphics = XGraphics.FromPdfPage(PDFPage1)
@@ -143,7 +139,7 @@ Module ModPDFv2
                 ' Legend border off and shadow white, so neither shows on the white page. The
                 ' saved shadow colour is set back after the capture.
                 frmMain.chartTest.Legends(0).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.NotSet
-                Dim Color1 As Color = frmMain.chartTest.Legends(0).ShadowColor
+                Dim ColorSombraLeyenda As Color = frmMain.chartTest.Legends(0).ShadowColor
                 frmMain.chartTest.Legends(0).ShadowColor = Color.White
 
                 ' Saved before hiding, so the labels are shown again only if they were visible. It
@@ -162,7 +158,7 @@ Module ModPDFv2
                 bmpChart.Dispose()
                 frmMain.chartTest.ChartAreas(0).Visible = True
                 frmMain.chartTest.Legends(0).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
-                frmMain.chartTest.Legends(0).ShadowColor = Color1
+                frmMain.chartTest.Legends(0).ShadowColor = ColorSombraLeyenda
 
                 If (mvarEranVisiblesLosTitulosEjes = True) Then
                     frmMain.lblTituloEjeXpolar.Visible = True
@@ -172,9 +168,9 @@ Module ModPDFv2
                 ' 835 by 465 at (-110, 85). A negative x pushes the left margin of the image off
                 ' the page.
                 If (frmMain.chartTest.Series(0).ChartType = DataVisualization.Charting.SeriesChartType.Polar) Then
-                    gfxHor.DrawImage(ChartImage, -100, 35, (AnchoPage1 * RelacionAlcAnch) - 60, AnchoPage1 - 60)
+                    gfxHor.DrawImage(ChartImage, -100, 35, (AltoPagina1 * RelacionAlcAnch) - 60, AltoPagina1 - 60)
                 Else
-                    gfxHor.DrawImage(ChartImage, -110, 85, AnchoPage1 * RelacionAlcAnch, CInt(AnchoPage1 - 130))
+                    gfxHor.DrawImage(ChartImage, -110, 85, AltoPagina1 * RelacionAlcAnch, CInt(AltoPagina1 - 130))
                 End If
                 'FIN Exportamos el gráfico
 
@@ -192,7 +188,7 @@ Module ModPDFv2
                 frmMain.chartTest.BorderSkin.SkinStyle = DataVisualization.Charting.BorderSkinStyle.Raised
                 frmMain.chartTest.Legends(0).Enabled = True
                 frmMain.chartTest.Legends(0).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
-                frmMain.chartTest.Legends(0).ShadowColor = Color1
+                frmMain.chartTest.Legends(0).ShadowColor = ColorSombraLeyenda
                 ' Divider at x 600 between the chart and the tables, which start at 610. It runs
                 ' from y 77 to 585.
                 gfxHor.DrawLine(New XPen(XColor.FromArgb(0, 0, 0)), 600, 77, 600, 585)
@@ -204,7 +200,7 @@ Module ModPDFv2
                 ' VB's string conversion of a midnight Date gives only the date, in the current
                 ' culture's short format. The time comes from Now separately.
                 Dim TextoFecha As String = "Archivo generado el " & DateTime.Today.Date & " a las " & Format(Now, "HH:mm")
-                gfxHor.DrawString(TextoFecha, fontFecha, XBrushes.Black, 13, AnchoPage1 - 50, XStringFormat.TopLeft)
+                gfxHor.DrawString(TextoFecha, fontFecha, XBrushes.Black, 13, AltoPagina1 - 50, XStringFormat.TopLeft)
 
                 'dibujamos el texto que idenfitica el grafico representado. en la esquina inferior derecha.
                 Dim TextoConfiguracion As String = ""
@@ -224,12 +220,12 @@ Module ModPDFv2
                 End Select
                 ' Right-aligned so the text ends at x 590, left of the divider at 600, on the
                 ' date's line at y 545.
-                gfxHor.DrawString(TextoConfiguracion, fontFecha, XBrushes.Black, 590 - gfxHor.MeasureString(TextoConfiguracion, fontFecha).Width, AnchoPage1 - 50, XStringFormat.TopLeft)
+                gfxHor.DrawString(TextoConfiguracion, fontFecha, XBrushes.Black, 590 - gfxHor.MeasureString(TextoConfiguracion, fontFecha).Width, AltoPagina1 - 50, XStringFormat.TopLeft)
 
                 'Logotipo de la empresa.
                 fontStdBN = New XFont(NOMBRE_FUENTE, 11, XFontStyleEx.Regular)
                 ' Footer frame at y 565 (595 - 30), 568 wide.
-                Box(10, AnchoPage1 - 30, 568, 20, fontStdBN, TextoExtra, gfxHor, True, Transp, Negro, XStringAlignment.Near, XLineAlignment.Center)
+                Box(10, AltoPagina1 - 30, 568, 20, fontStdBN, TextoExtra, gfxHor, True, Transp, Negro, XStringAlignment.Near, XLineAlignment.Center)
                 Dim ColBasica As Integer = 94
                 Dim ColBasicaGrande As Integer = 128
                 Dim CeldaBasicax2 As Integer = 20
@@ -237,25 +233,24 @@ Module ModPDFv2
                 Dim ComienzoY As Integer = 15
 
                 Dim ImageLogo As XImage = ImagenPDF(frmMain.pboxLogo.Image)
-                Dim AnchoLogo As Double = 1.7 * BaseLogo
-                ' Keeps the logo's aspect ratio. AnchoLogo is the drawn height, 1.7 * 28.2857 =
-                ' 48.09, and AltoLogo the drawn width. A 200 x 100 logo is drawn 96.17 wide and
-                ' 48.09 high.
-                Dim AltoLogo As Double = ImageLogo.Width * AnchoLogo / ImageLogo.Height
-                gfxHor.DrawImage(ImageLogo, 25, ComienzoY, AltoLogo, AnchoLogo)
-                gfxHor.DrawString(frmMain.txtTituloPDF.Text, fontTitulo, XBrushes.Black, 25 + AltoLogo + 200, 20, XStringFormat.TopCenter)
+                Dim AltoLogo As Double = 1.7 * BaseLogo
+                ' Keeps the logo's aspect ratio: 1.7 * 28.2857 = 48.09 high, so a 200 x 100 logo is
+                ' drawn 96.17 wide.
+                Dim AnchoLogo As Double = ImageLogo.Width * AltoLogo / ImageLogo.Height
+                gfxHor.DrawImage(ImageLogo, 25, ComienzoY, AnchoLogo, AltoLogo)
+                gfxHor.DrawString(frmMain.txtTituloPDF.Text, fontTitulo, XBrushes.Black, 25 + AnchoLogo + 200, 20, XStringFormat.TopCenter)
                 ' 15 + 48.09 + 10 gives 73 after conversion to Integer.
-                ComienzoY = ComienzoY + AnchoLogo + 10
+                ComienzoY = ComienzoY + AltoLogo + 10
 
                 ' Dibujamos el encabezado de resultados 
                 Dim fontINF_RES_SUBTITULO As XFont = New XFont(NOMBRE_FUENTE, 19, XFontStyleEx.Bold Or XFontStyleEx.Underline)
                 ' Centred over the right-hand column: 842 - (842 - 610 + 10) / 2 = 721.
-                gfxHor.DrawString("Informe de resultados", fontINF_RES_SUBTITULO, XBrushes.Black, AlturaPage1 - ((AlturaPage1 - ComienzoX + 10) / 2), ComienzoY, XStringFormat.TopCenter)
+                gfxHor.DrawString("Informe de resultados", fontINF_RES_SUBTITULO, XBrushes.Black, AnchoPagina1 - ((AnchoPagina1 - ComienzoX + 10) / 2), ComienzoY, XStringFormat.TopCenter)
 
                 ' Y is passed ByRef. The details table leaves ComienzoY at the top of its last
                 ' row: 73 + 37 + 25 + 9 * 20 = 315... with ten 20-point steps after the first row
                 ' it ends at 335, and the subtitle then sits 30 lower, at 365.
-                Mostrar_Informe_Resultados(gfxHor, ComienzoX, ComienzoY, ColBasica, CeldaBasicax2, ColBasica, ColBasicaGrande, AlturaPage1, AnchoPage1, fontStdBN, fontBasicoBN)
+                Mostrar_Informe_Resultados(gfxHor, ComienzoX, ComienzoY, ColBasica, CeldaBasicax2, ColBasica, ColBasicaGrande, AnchoPagina1, AltoPagina1, fontStdBN, fontBasicoBN)
                 ComienzoY = ComienzoY + 30
 
                 ' Resultados de los tests del grafico.
@@ -300,21 +295,21 @@ Module ModPDFv2
 
                 'dibujamos todas las observaciones.
                 Dim LineaCompleta As String = ""
-                ' IndiceCaracterIni is a 1-based start and IndiceCaracterFin is used as a length,
-                ' because Mid takes (text, start, length).
+                ' IndiceCaracterIni is a 1-based start and NumCaracteresLinea a length, as Mid takes
+                ' (text, start, length).
                 Dim IndiceCaracterIni As Integer = 1
-                Dim IndiceCaracterFin As Integer = 1
-                Dim Dibujado As Boolean = True
-                LineaCompleta = Mid(Observacion, 1, IndiceCaracterFin)
+                Dim NumCaracteresLinea As Integer = 1
+                Dim DibujarMarco As Boolean = True
+                LineaCompleta = Mid(Observacion, 1, NumCaracteresLinea)
                 ' With empty observations this loop never runs, and only the label box appears.
                 Do While (IndiceCaracterIni <= Observacion.Length)
                     ' Iteramos dentro de la cadena de texto de observaciones hasta que el tamaño ocupado por el texto ocupe mas
                     ' que la anchura de las dos celdas convinadas.
-                    Do While ((gfxHor.MeasureString(LineaCompleta, fontStdBN).Width < ColBasica + ColBasicaGrande - 10) And (IndiceCaracterFin <= Observacion.Length))
+                    Do While ((gfxHor.MeasureString(LineaCompleta, fontStdBN).Width < ColBasica + ColBasicaGrande - 10) And (NumCaracteresLinea <= Observacion.Length))
                         ' Grows the line one character at a time until it is at least 212 points
                         ' wide (94 + 128 - 10) or runs past the end of the text.
-                        IndiceCaracterFin = IndiceCaracterFin + 1
-                        LineaCompleta = Mid(Observacion, IndiceCaracterIni, IndiceCaracterFin)
+                        NumCaracteresLinea = NumCaracteresLinea + 1
+                        LineaCompleta = Mid(Observacion, IndiceCaracterIni, NumCaracteresLinea)
                     Loop
                     'Revisamos si el ultimo renglon lo escribimos o no, para que no nos quedemos con alguna palabra sin escribir.
                     '   - Si la ultima palabra es mas larga que el resto del texto, no trataremos de añadirla pues se irá fuera
@@ -325,26 +320,26 @@ Module ModPDFv2
                     ' Position of the first space after the character that follows the line, or 0
                     ' when there is none. LenUltimaPalabra counts from the line's last space to
                     ' its end, space included.
-                    Dim LenPalabraSig As Integer = InStr(Mid(Observacion, IndiceCaracterIni + IndiceCaracterFin + 1, Observacion.Length), " ")
+                    Dim LenPalabraSig As Integer = InStr(Mid(Observacion, IndiceCaracterIni + NumCaracteresLinea + 1, Observacion.Length), " ")
                     ' When either length is under 4 the break moves. If the trailing fragment is
                     ' shorter, the line is cut back so it ends at its last space; otherwise it
                     ' grows by LenPalabraSig + 1 characters.
                     If (Math.Min(LenPalabraSig, LenUltimaPalabra) < 4) Then
                         If (LenUltimaPalabra < LenPalabraSig) Then
-                            IndiceCaracterFin = IndiceCaracterFin - LenUltimaPalabra + 1
+                            NumCaracteresLinea = NumCaracteresLinea - LenUltimaPalabra + 1
                         Else
-                            IndiceCaracterFin = IndiceCaracterFin + LenPalabraSig + 1
+                            NumCaracteresLinea = NumCaracteresLinea + LenPalabraSig + 1
                         End If
-                        LineaCompleta = Mid(Observacion, IndiceCaracterIni, IndiceCaracterFin)
+                        LineaCompleta = Mid(Observacion, IndiceCaracterIni, NumCaracteresLinea)
                     End If
                     ' The text box is 222 wide (94 + 128) and 60 high, one row below the label,
                     ' with text aligned to its top. Its frame flag is true only on the first pass.
-                    Box(ComienzoX, ComienzoY + CeldaBasicax2, ColBasica + ColBasicaGrande, CeldaBasicax2 + CeldaBasicax2 + CeldaBasicax2, fontStdBN, LineaCompleta, gfxHor, Dibujado, Transp, Negro, XStringAlignment.Near, XLineAlignment.Near)
-                    Dibujado = False
+                    Box(ComienzoX, ComienzoY + CeldaBasicax2, ColBasica + ColBasicaGrande, CeldaBasicax2 + CeldaBasicax2 + CeldaBasicax2, fontStdBN, LineaCompleta, gfxHor, DibujarMarco, Transp, Negro, XStringAlignment.Near, XLineAlignment.Near)
+                    DibujarMarco = False
 
                     ' The next line starts right after the characters just drawn.
-                    IndiceCaracterIni = IndiceCaracterIni + IndiceCaracterFin
-                    IndiceCaracterFin = 1
+                    IndiceCaracterIni = IndiceCaracterIni + NumCaracteresLinea
+                    NumCaracteresLinea = 1
                     ' Seeds the next pass with a single character, as before the first pass.
                     LineaCompleta = Mid(Observacion, IndiceCaracterIni, 1)
                     ' Each following line is 13 points lower (20 - 7), so the text moves down
@@ -359,7 +354,7 @@ Module ModPDFv2
                     ' The page number appears only when a second page will follow. The condition
                     ' repeats the one that opens page 2.
                     Dim fontPaginas As XFont = New XFont(NOMBRE_FUENTE, 10, XFontStyleEx.Regular)
-                    gfxHor.DrawString("Pag. 1/2", fontPaginas, XBrushes.Black, AlturaPage1 - 40, AnchoPage1 - 15, XStringFormat.TopLeft)
+                    gfxHor.DrawString("Pag. 1/2", fontPaginas, XBrushes.Black, AnchoPagina1 - 40, AltoPagina1 - 15, XStringFormat.TopLeft)
                 End If
 
                 'TEXTO DE RESUMEN.
@@ -421,31 +416,28 @@ Module ModPDFv2
             '************************************************************
             '   GRAFICOS VERTICALES
             If (frmMain.sTabVertical.Visible And ((IndFilaIn(1) > -1) Or (IndFilaIn(2) > -1) Or (IndFilaIn(3) > -1))) Then
-                Dim PDFPage2 As New PdfPage
-                PDFPage2 = PdfDoc.AddPage
+                Dim PDFPage2 As PdfPage = PdfDoc.AddPage
                 PDFPage2.Size = PageSize.A4
                 PDFPage2.Orientation = PageOrientation.Landscape
-                ' As on page 1, Altura is the horizontal extent (842) and Anchura the vertical one
-                ' (595).
-                Dim Altura As Double = PDFPage2.Width
-                Dim Anchura As Double = PDFPage2.Height
-                Dim AnchoDibujado As Integer = Altura / 2 + 20
+                Dim AnchoPagina2 As Double = PDFPage2.Width
+                Dim AltoPagina2 As Double = PDFPage2.Height
+                Dim AnchoDibujado As Integer = AnchoPagina2 / 2 + 20
 
                 Dim gfxVert As XGraphics = XGraphics.FromPdfPage(PDFPage2)
 
                 ' Logotipo de la empresa.
                 Dim ImageLogo As XImage = ImagenPDF(frmMain.pboxLogo.Image)
-                Dim AnchoLogo As Double = 1.7 * BaseLogo
-                Dim AltoLogo As Double = ImageLogo.Width * AnchoLogo / ImageLogo.Height
-                gfxVert.DrawImage(ImageLogo, 25, 10, AltoLogo, AnchoLogo)
-                gfxVert.DrawString(frmMain.txtTituloPDF.Text, fontTitulo, XBrushes.Black, 25 + AltoLogo + 200, 15, XStringFormat.TopCenter)
+                Dim AltoLogo As Double = 1.7 * BaseLogo
+                Dim AnchoLogo As Double = ImageLogo.Width * AltoLogo / ImageLogo.Height
+                gfxVert.DrawImage(ImageLogo, 25, 10, AnchoLogo, AltoLogo)
+                gfxVert.DrawString(frmMain.txtTituloPDF.Text, fontTitulo, XBrushes.Black, 25 + AnchoLogo + 200, 15, XStringFormat.TopCenter)
 
                 ' Ratios para diferentes tamaños de los graficos. (En principio todos tienen la misma proporcion 
                 ' entre ternas o cuaternas
                 Dim RatioLat As Double = 2.7
-                ' cResgitros and DivTotal feed the average divergence. Each drawn vertical block
+                ' cRegistros and DivTotal feed the average divergence. Each drawn vertical block
                 ' adds one to the count.
-                Dim cResgitros As Integer = 0
+                Dim cRegistros As Integer = 0
                 Dim DivTotal As Double = 0
                 Dim SubtitulosTerna As XFont = New XFont(NOMBRE_FUENTE, 12, XFontStyleEx.Underline)
                 Dim FilaM As Integer = 0
@@ -467,13 +459,13 @@ Module ModPDFv2
                     ' Es necesario recalcular los parámetros en función de los gráficos que se han de 
                     ' representar.
                     'Posición inicial del grafico vertical superior: Y=100
-                    Dim ColuRes As Integer = CInt(Altura - 150)
+                    Dim ColuRes As Integer = CInt(AnchoPagina2 - 150)
                     ' The second chart goes top right. Its summary is at x = 842 - 150 = 692, y =
                     ' 110. The summaries at y 5, 110 and 215 each fit a heading and five 17-point
                     ' rows without overlapping.
                     FilaD = 110
                     ' Para alineación de los subtítulos de las distintas gráficas.
-                    ColuM = CInt(Altura / 2) - 40
+                    ColuM = CInt(AnchoPagina2 / 2) - 40
                     FilaM = 100
                     gfxVert.DrawString(frmMain.txtTestVertTextoLibre_2.Text, SubtitulosTerna, XBrushes.Black, ColuM, FilaM, XStringFormat.TopLeft)
                     ' Fixed panel size for the capture. After the three blocks, the panels get
@@ -516,7 +508,7 @@ Module ModPDFv2
                     bmpChart.Dispose()
                     ' Guardamos a fichero el grafico actual al tamaño minimo para poder redimensionar la hoja y guardar un fichero
                     ' mas comprimido.
-                    Dim AltoChartImage As Integer = CInt(Altura / RatioLat) / (ChartImage.Width / ChartImage.Height)
+                    Dim AltoChartImage As Integer = CInt(AnchoPagina2 / RatioLat) / (ChartImage.Width / ChartImage.Height)
                     frmMain.ChartVertical2.ChartAreas(0).Visible = False
                     frmMain.ChartVertical2.Legends(0).Enabled = True
                     frmMain.ChartVertical2.Legends(0).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.NotSet
@@ -528,7 +520,7 @@ Module ModPDFv2
                     Dim ChartImage2 As XImage = ImagenPDF(bmpChart2)
                     bmpChart2.Dispose()
                     ' The legend image sits at (340, 120), at the same size as the plot image.
-                    gfxVert.DrawImage(ChartImage2, 340, 120, CInt(Altura / RatioLat), AltoChartImage)
+                    gfxVert.DrawImage(ChartImage2, 340, 120, CInt(AnchoPagina2 / RatioLat), AltoChartImage)
 
                     frmMain.ChartVertical2.ChartAreas(0).Visible = True
                     frmMain.ChartVertical2.Legends(0).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
@@ -536,9 +528,9 @@ Module ModPDFv2
 
                     ' Plot position: 421 - 85 = 336 across, and 298 - 30 - 180 + 40 = 128 down for
                     ' a 180-point image. CInt rounds 297.5 to the even 298.
-                    ColuA = CInt(Altura / 2) - 50 - 10 - 25
-                    FilaA = CInt(Anchura / 2) - 30 - AltoChartImage + 10 + 10 + 20
-                    gfxVert.DrawImage(ChartImage, ColuA, FilaA, CInt(Altura / RatioLat), AltoChartImage)
+                    ColuA = CInt(AnchoPagina2 / 2) - 50 - 10 - 25
+                    FilaA = CInt(AltoPagina2 / 2) - 30 - AltoChartImage + 10 + 10 + 20
+                    gfxVert.DrawImage(ChartImage, ColuA, FilaA, CInt(AnchoPagina2 / RatioLat), AltoChartImage)
                     ' Retornamos el valor original al color de background.
                     frmMain.ChartVertical2.BackColor = ColBack
                     frmMain.ChartVertical2.Titles(0).Visible = True
@@ -549,7 +541,7 @@ Module ModPDFv2
                     ' FIN Dibujo de un cuadrado de color.
                     '******************************************
                     Incluir_Resumen_Resultados(ColuRes, FilaD, frmMain.VectorDeTests_V2(IndFilaIn(2)), 1, gfxVert)
-                    cResgitros = cResgitros + 1
+                    cRegistros = cRegistros + 1
                     DivTotal = DivTotal + frmMain.VectorDeTests_V2(IndFilaIn(2)).Divergencia
 
                 End If
@@ -560,7 +552,7 @@ Module ModPDFv2
                     ColuM = 25
                     FilaM = 100
                     ' The first chart's summary is at x 692 and y 5, above the second one.
-                    Dim ArgReducMoreTexto As Integer = Altura - 150  ' Ajustamos el tamaño del gráfico para que Enmedio el texto con los de más debajo.
+                    Dim ColuRes As Integer = AnchoPagina2 - 150  ' Ajustamos el tamaño del gráfico para que Enmedio el texto con los de más debajo.
                     FilaD = 5
                     'No se trata de un grafico, como los de más abajo, porque en el PDF disponemos de más espacio.
                     gfxVert.DrawString(frmMain.txtTestVertTextoLibre_1.Text, SubtitulosTerna, XBrushes.Black, ColuM, FilaM, XStringFormat.TopLeft)
@@ -602,7 +594,7 @@ Module ModPDFv2
                         ' this mode, so the change reaches only this chart.
                         RatioLat = 1.3
                     End If
-                    Dim AltoChartImage As Integer = CInt(Altura / RatioLat) / (ChartImage.Width / ChartImage.Height)
+                    Dim AltoChartImage As Integer = CInt(AnchoPagina2 / RatioLat) / (ChartImage.Width / ChartImage.Height)
                     frmMain.ChartVertical1.ChartAreas(0).Visible = False
                     frmMain.ChartVertical1.Legends(0).Enabled = True
                     frmMain.ChartVertical1.Legends(0).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.NotSet
@@ -614,7 +606,7 @@ Module ModPDFv2
                     Dim ChartImage2 As XImage = ImagenPDF(bmpChart2)
                     bmpChart2.Dispose()
                     ' The legend goes at the left edge, 120 down.
-                    gfxVert.DrawImage(ChartImage2, 0, 120, CInt(Altura / RatioLat), AltoChartImage)
+                    gfxVert.DrawImage(ChartImage2, 0, 120, CInt(AnchoPagina2 / RatioLat), AltoChartImage)
                     ' Mostramos el grafico original
                     frmMain.ChartVertical1.ChartAreas(0).Visible = True
                     frmMain.ChartVertical1.Legends(0).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
@@ -622,14 +614,14 @@ Module ModPDFv2
 
                     ColuA = 10 ' Posición X del grafico
                     ' For a 180-point image: 298 - 30 - 180 + 40 = 128.
-                    FilaA = CInt(Anchura / 2) - 30 - AltoChartImage + 10 + 10 + 20 ' Altura donde situamos el grafico
+                    FilaA = CInt(AltoPagina2 / 2) - 30 - AltoChartImage + 10 + 10 + 20 ' Altura donde situamos el grafico
                     If (PuntoCero) Then
                         ColuA = ColuA + 10
                         ' Sectorial mode: a 648 x 374 image (from a 407 x 235 bitmap) moves to x
                         ' 20 and y 298 - 30 - 374 + 40 + 175 = 109.
                         FilaA = FilaA + 125 + 50
                     End If
-                    gfxVert.DrawImage(ChartImage, ColuA, FilaA, CInt(Altura / RatioLat), AltoChartImage)
+                    gfxVert.DrawImage(ChartImage, ColuA, FilaA, CInt(AnchoPagina2 / RatioLat), AltoChartImage)
                     ' Retornamos el valor original al color de background.
                     frmMain.ChartVertical1.BackColor = ColBack
                     frmMain.ChartVertical1.BorderlineWidth = 2
@@ -637,8 +629,8 @@ Module ModPDFv2
                     frmMain.ChartVertical1.Legends(0).Enabled = True
                     '******************************************
                     ' Fin Dibujo de un cuadrado de color.
-                    Incluir_Resumen_Resultados(ArgReducMoreTexto, FilaD, frmMain.VectorDeTests_V1(IndFilaIn(1)), 0, gfxVert)
-                    cResgitros = cResgitros + 1
+                    Incluir_Resumen_Resultados(ColuRes, FilaD, frmMain.VectorDeTests_V1(IndFilaIn(1)), 0, gfxVert)
+                    cRegistros = cRegistros + 1
                     DivTotal = DivTotal + frmMain.VectorDeTests_V1(IndFilaIn(1)).Divergencia
 
                 End If
@@ -648,7 +640,7 @@ Module ModPDFv2
                 If ((Not PuntoCero) AndAlso (IndFilaIn(3) > -1)) Then
                     ' Es necesario recalcular los parámetros en función de los gráficos que se han de 
                     ' representar.
-                    Dim ColuRes As Integer = CInt(Altura - 150)
+                    Dim ColuRes As Integer = CInt(AnchoPagina2 - 150)
                     ' The third chart goes bottom left. Its summary is at y 215, below the second
                     ' one's.
                     FilaD = 215
@@ -656,7 +648,7 @@ Module ModPDFv2
                     ColuM = 25
                     ' The subtitle sits at 298 + 25 = 323, just under the horizontal divider at
                     ' 313.
-                    FilaM = CInt(Anchura / 2.0) + 25
+                    FilaM = CInt(AltoPagina2 / 2.0) + 25
 
                     gfxVert.DrawString(frmMain.txtTestVertTextoLibre_3.Text, SubtitulosTerna, XBrushes.Black, ColuM, FilaM, XStringFormat.TopLeft)
                     frmMain.pnlChartV3.Width = 407
@@ -690,9 +682,9 @@ Module ModPDFv2
                     bmpChart.Dispose()
                     ' Guardamos a fichero el grafico actual al tamaño minimo para poder redimensionar la hoja y guardar un fichero
                     ' mas comprimido.
-                    Dim AnchoChartImage As Integer = CInt(Altura / RatioLat)
+                    Dim AnchoChartImage As Integer = CInt(AnchoPagina2 / RatioLat)
 
-                    Dim AltoChartImage As Integer = CInt(Altura / RatioLat) / (ChartImage.Width / ChartImage.Height)
+                    Dim AltoChartImage As Integer = CInt(AnchoPagina2 / RatioLat) / (ChartImage.Width / ChartImage.Height)
                     frmMain.ChartVertical3.ChartAreas(0).Visible = False
                     frmMain.ChartVertical3.Legends(0).Enabled = True
                     frmMain.ChartVertical3.Legends(0).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.NotSet
@@ -704,17 +696,17 @@ Module ModPDFv2
                     Dim ChartImage2 As XImage = ImagenPDF(bmpChart2)
                     bmpChart2.Dispose()
                     ' The legend goes at x 0, y 350.
-                    gfxVert.DrawImage(ChartImage2, 0, 350, CInt(Altura / RatioLat), AltoChartImage)
+                    gfxVert.DrawImage(ChartImage2, 0, 350, CInt(AnchoPagina2 / RatioLat), AltoChartImage)
 
                     frmMain.ChartVertical3.ChartAreas(0).Visible = True
                     frmMain.ChartVertical3.Legends(0).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
                     frmMain.ChartVertical3.Legends(0).ShadowColor = ChartShadowColor
 
                     ColuA = 10
-                    ' Keeps the image bottom at Anchura - 52. For a 180-point image: 595 - 70 -
+                    ' Keeps the image bottom at AltoPagina2 - 52. For a 180-point image: 595 - 70 -
                     ' 180 + 18 = 363.
-                    FilaA = CInt(Anchura) - 70 - AltoChartImage + 18
-                    gfxVert.DrawImage(ChartImage, ColuA, FilaA, CInt(Altura / RatioLat), AltoChartImage)
+                    FilaA = CInt(AltoPagina2) - 70 - AltoChartImage + 18
+                    gfxVert.DrawImage(ChartImage, ColuA, FilaA, CInt(AnchoPagina2 / RatioLat), AltoChartImage)
                     ' Retornamos el valor original al color de background.
                     frmMain.ChartVertical3.BackColor = ColBack
                     frmMain.ChartVertical3.BorderlineWidth = 2
@@ -722,7 +714,7 @@ Module ModPDFv2
                     frmMain.ChartVertical3.Legends(0).Enabled = True
                     '******************************************
                     Incluir_Resumen_Resultados(ColuRes, FilaD, frmMain.VectorDeTests_V3(IndFilaIn(3)), 2, gfxVert)
-                    cResgitros = cResgitros + 1
+                    cRegistros = cRegistros + 1
                     DivTotal = DivTotal + frmMain.VectorDeTests_V3(IndFilaIn(3)).Divergencia
 
 
@@ -746,8 +738,8 @@ Module ModPDFv2
                 If (Not PuntoCero) Then
                     ' Quadrant dividers, drawn only when three charts can appear: a vertical line
                     ' at x 346 from y 77 to 535, and a horizontal one at y 313 from x 10 to 667.
-                    gfxVert.DrawLine(cuadroCont, CInt(Altura / 2) - 50 - 25, 77, CInt(Altura / 2) - 50 - 25, Anchura - 60)
-                    gfxVert.DrawLine(cuadroCont, 10, CInt(Anchura / 2) - 5 + 20, Altura - 175, CInt(Anchura / 2) - 5 + 20)
+                    gfxVert.DrawLine(cuadroCont, CInt(AnchoPagina2 / 2) - 50 - 25, 77, CInt(AnchoPagina2 / 2) - 50 - 25, AltoPagina2 - 60)
+                    gfxVert.DrawLine(cuadroCont, 10, CInt(AltoPagina2 / 2) - 5 + 20, AnchoPagina2 - 175, CInt(AltoPagina2 / 2) - 5 + 20)
                 End If
 
                 ' INFO GENERAL.
@@ -758,19 +750,18 @@ Module ModPDFv2
                 'Cuadrado mostrando la colorimetria.
                 '=======================================================================
                 ' Dibujamos rectángulo con color
-                Dim CanPosX As Integer = 200
-                ' Colour box of 200 x 200 at x 421 - 60 = 361 and y 595 - 70 - 200 = 325. CanPosX
-                ' is used for the y offset; here it equals CanPosY.
-                Dim CanPosY As Integer = 200
-                Dim ComienzoX As Integer = (CInt(Altura / 2)) - 50 - 10
-                Dim ComienzoY As Integer = CInt(Anchura) - 70 - CanPosX
+                Dim AnchoCuadroColor As Integer = 200
+                ' Colour box of 200 x 200 at x 421 - 60 = 361 and y 595 - 70 - 200 = 325.
+                Dim AltoCuadroColor As Integer = 200
+                Dim ComienzoX As Integer = (CInt(AnchoPagina2 / 2)) - 50 - 10
+                Dim ComienzoY As Integer = CInt(AltoPagina2) - 70 - AltoCuadroColor
 
                 ' Sectorial mode has no right-hand quadrants, so a 150-point box goes at the top
                 ' right: x = 842 - 150 - 15 = 677, y 175.
                 If (PuntoCero) Then
-                    CanPosX = 150
-                    CanPosY = 150
-                    ComienzoX = CInt(Altura - CanPosX - 15)
+                    AnchoCuadroColor = 150
+                    AltoCuadroColor = 150
+                    ComienzoX = CInt(AnchoPagina2 - AnchoCuadroColor - 15)
                     ComienzoY = 175
                 End If
                 'Capturamos el black info a bitmap para poder traspasarlo al PDF.
@@ -780,17 +771,17 @@ Module ModPDFv2
                 frmMain.pboxColor.DrawToBitmap(bmpColor, frmMain.pboxColor.DisplayRectangle)
                 Dim ImageInf As XImage = ImagenPDF(bmpColor)
                 bmpColor.Dispose()
-                gfxVert.DrawImage(ImageInf, ComienzoX, ComienzoY, CanPosX, CanPosY)
+                gfxVert.DrawImage(ImageInf, ComienzoX, ComienzoY, AnchoCuadroColor, AltoCuadroColor)
 
                 '=======================================================================
                 ' Dibujo de los cuadrados contenedores...
 
                 Dim posIniCont As New Point With {
-                    .X = CInt(Altura / 2) - 40,
+                    .X = CInt(AnchoPagina2 / 2) - 40,
                     .Y = 25
                 }
                 Dim posFinCont As New Point With {
-                    .X = CInt(Altura / 2) + 225,
+                    .X = CInt(AnchoPagina2 / 2) + 225,
                     .Y = 284
                 }
 
@@ -799,8 +790,8 @@ Module ModPDFv2
                 ' 320..535 for the default box.
                 posIniCont.X = ComienzoX - 5
                 posIniCont.Y = ComienzoY - 5
-                posFinCont.X = posIniCont.X + CanPosX + 10
-                posFinCont.Y = posIniCont.Y + CanPosY + 10
+                posFinCont.X = posIniCont.X + AnchoCuadroColor + 10
+                posFinCont.Y = posIniCont.Y + AltoCuadroColor + 10
 
                 gfxVert.DrawLine(cuadroCont, posIniCont.X, posIniCont.Y, posFinCont.X, posIniCont.Y)
                 gfxVert.DrawLine(cuadroCont, posIniCont.X, posIniCont.Y, posIniCont.X, posFinCont.Y)
@@ -808,7 +799,7 @@ Module ModPDFv2
                 gfxVert.DrawLine(cuadroCont, posFinCont.X, posIniCont.Y, posFinCont.X, posFinCont.Y)
 
                 ' Mostramos resultados de colorimetria
-                Dim ColuGuardadoRes As Integer = Altura - 150
+                Dim ColuGuardadoRes As Integer = AnchoPagina2 - 150
                 ' Colorimetry at (692, 344): a heading, then rows at 361, 378 and 395.
                 Dim FilaGuardadoRes As Integer = 344
 
@@ -821,7 +812,7 @@ Module ModPDFv2
                 Dim AnchoCeldas1 As Integer = 80
                 Dim AnchoCeldas2 As Integer = 60
                 Dim AltoCelda As Integer = 17
-                Dim ColuA2 As Integer = Altura - 150
+                Dim ColuA2 As Integer = AnchoPagina2 - 150
                 ' The divergence row at y 325 ends at 342, just above the colorimetry heading at
                 ' 344.
                 Dim FilaA2 As Integer = 325
@@ -830,10 +821,10 @@ Module ModPDFv2
                     ' to 120.
                     FilaA2 = 120
                 End If
-                ' Average over the blocks actually drawn, which cResgitros counts. Divergences
+                ' Average over the blocks actually drawn, which cRegistros counts. Divergences
                 ' 1.2, 1.5 and 1.8 give 4.5 / 3 = 1.50; with no block drawn the value stays empty.
                 ' Format uses the current culture's decimal separator.
-                Dim tmpDiv As String = If(cResgitros > 0, Format(DivTotal / cResgitros, "0.00"), "")
+                Dim tmpDiv As String = If(cRegistros > 0, Format(DivTotal / cRegistros, "0.00"), "")
                 Box(ColuA2, FilaA2, AnchoCeldas1, AltoCelda, fontStdBN, "Divergencia:", gfxVert, True, Transp, Negro, XStringAlignment.Near, XLineAlignment.Center)
                 Box(ColuA2 + AnchoCeldas1, FilaA2, AnchoCeldas2, AltoCelda, fontStdBN, tmpDiv, gfxVert, True, Transp, Negro, XStringAlignment.Near, XLineAlignment.Center)
 
@@ -853,13 +844,13 @@ Module ModPDFv2
                     AnchoCeldas1 = AnchoCeldas1 + 30
                     AnchoCeldas2 = AnchoCeldas2 + 80
 
-                    Mostrar_Informe_Resultados(gfxVert, ColuA2, FilaA2, AnchoCeldas1, AltoCelda, AnchoCeldas1, AnchoCeldas2, Altura, Anchura, fontStdBN, fontBasicoBN)
+                    Mostrar_Informe_Resultados(gfxVert, ColuA2, FilaA2, AnchoCeldas1, AltoCelda, AnchoCeldas1, AnchoCeldas2, AnchoPagina2, AltoPagina2, fontStdBN, fontBasicoBN)
                 End If
                 fontStdBN = New XFont(NOMBRE_FUENTE, 11, XFontStyleEx.Regular)
                 Dim TextoFecha2 As String = "Archivo generado el " & DateTime.Today.Date & " a las " & Format(Now, "HH:mm")
-                gfxVert.DrawString(TextoFecha2, fontStdBN, XBrushes.Black, 13, Anchura - 50, XStringFormat.TopLeft)
+                gfxVert.DrawString(TextoFecha2, fontStdBN, XBrushes.Black, 13, AltoPagina2 - 50, XStringFormat.TopLeft)
 
-                Box(10, Anchura - 30, 568, 20, fontStdBN, TextoExtra, gfxVert, True, Transp, Negro, XStringAlignment.Near, XLineAlignment.Center)
+                Box(10, AltoPagina2 - 30, 568, 20, fontStdBN, TextoExtra, gfxVert, True, Transp, Negro, XStringAlignment.Near, XLineAlignment.Center)
 
                 ' CONTENIDOS en la cabecera del PDF.
                 ' Numero de pagina.
@@ -867,7 +858,7 @@ Module ModPDFv2
                     Dim fontPaginas As XFont = New XFont(NOMBRE_FUENTE, 10, XFontStyleEx.Regular)
                     ' The page number appears only when page 1 exists, matching the check on page
                     ' 1.
-                    gfxVert.DrawString("Pag. 2/2", fontPaginas, XBrushes.Black, Altura - 40, Anchura - 15, XStringFormat.TopLeft)
+                    gfxVert.DrawString("Pag. 2/2", fontPaginas, XBrushes.Black, AnchoPagina2 - 40, AltoPagina2 - 15, XStringFormat.TopLeft)
                 End If
 
             End If
@@ -996,7 +987,6 @@ Module ModPDFv2
             Dim tmpTitulo As String = "c0"
             If IndiceTest = 1 Then tmpTitulo = "c120"
             If IndiceTest = 2 Then tmpTitulo = "c240"
-            Y = Y
             gfx.DrawString(" Resultados Inicio: " & tmpTitulo, SubTitulosTerna, XBrushes.Black, X, Y, XStringFormat.TopLeft)
             If frmMain.chkMaxima.Checked Then
                 ' The first row sits one row below the heading. Unticked statistics leave no gap.
@@ -1044,7 +1034,6 @@ Module ModPDFv2
             Dim AltoCelda As Integer = 17
             Dim SubTitulosTerna As XFont = New XFont(NOMBRE_FUENTE, 12, XFontStyleEx.Bold Or XFontStyleEx.Underline)
             Dim fontStdBN As XFont = New XFont(NOMBRE_FUENTE, 11, XFontStyleEx.Regular)
-            Y = Y
             gfx.DrawString(" Resultados Colorimetría: ", SubTitulosTerna, XBrushes.Black, X, Y, XStringFormat.TopLeft)
 
             Y = Y + AltoCelda
@@ -1086,9 +1075,9 @@ Module ModPDFv2
                 pen = New XPen(XColor.FromArgb(255, 255, 255))
             End If
 
-            Dim BrusheBackGround As XBrush = ObtenerColor(ColorFondoIn)
-            Dim BrusheFont As XBrush = ObtenerColor(ColorTextoIn)
-            gfx.DrawRectangle(pen, BrusheBackGround, New XRect(X, Y, Ancho, Alto))
+            Dim BrushFondo As XBrush = ObtenerColor(ColorFondoIn)
+            Dim BrushTexto As XBrush = ObtenerColor(ColorTextoIn)
+            gfx.DrawRectangle(pen, BrushFondo, New XRect(X, Y, Ancho, Alto))
             ' Nothing compares equal to an empty string here, so in both cases only the rectangle
             ' is drawn.
             If Texto <> "" Then
@@ -1106,7 +1095,7 @@ Module ModPDFv2
                     Texto = " " & Texto
                 End If
 
-                gfx.DrawString(Texto, Font, BrusheFont, New XRect(X, Y, Ancho, Alto), format)
+                gfx.DrawString(Texto, Font, BrushTexto, New XRect(X, Y, Ancho, Alto), format)
             End If
         Catch ex As Exception
             ' Errors are shown and swallowed here, so one failed cell does not stop CrearPDF.
@@ -1121,43 +1110,43 @@ Module ModPDFv2
     ''' </summary>
     Private Function ObtenerColor(ColorIn As Byte) As XBrush
         Try
-            Dim ColorXX As XBrush
+            Dim Brocha As XBrush
             Select Case ColorIn
                 Case Transp
-                    ColorXX = XBrushes.Transparent
+                    Brocha = XBrushes.Transparent
                 Case Azul
-                    ColorXX = XBrushes.SteelBlue
+                    Brocha = XBrushes.SteelBlue
                 Case AzulClaro
-                    ColorXX = XBrushes.AliceBlue
+                    Brocha = XBrushes.AliceBlue
                 Case Morado
-                    ColorXX = XBrushes.Lavender
+                    Brocha = XBrushes.Lavender
                 Case Amarillo
-                    ColorXX = XBrushes.Yellow
+                    Brocha = XBrushes.Yellow
                 Case cMagenta
-                    ColorXX = XBrushes.Magenta
+                    Brocha = XBrushes.Magenta
                 Case cCyan
-                    ColorXX = XBrushes.Cyan
+                    Brocha = XBrushes.Cyan
                 Case Violeta
-                    ColorXX = XBrushes.Violet
+                    Brocha = XBrushes.Violet
                 Case Verde
-                    ColorXX = XBrushes.Green
+                    Brocha = XBrushes.Green
                 Case Rojo
-                    ColorXX = XBrushes.Red
+                    Brocha = XBrushes.Red
                 Case Negro
-                    ColorXX = XBrushes.Black
+                    Brocha = XBrushes.Black
                 Case Blanco
-                    ColorXX = XBrushes.White
+                    Brocha = XBrushes.White
                 Case Rodamina
-                    ColorXX = XBrushes.DeepPink
+                    Brocha = XBrushes.DeepPink
                 Case GrisClaro
-                    ColorXX = XBrushes.WhiteSmoke
+                    Brocha = XBrushes.WhiteSmoke
                 Case GrisOscuro
-                    ColorXX = XBrushes.SlateGray
+                    Brocha = XBrushes.SlateGray
                 Case Else
-                    ColorXX = XBrushes.Transparent
+                    Brocha = XBrushes.Transparent
             End Select
 
-            Return ColorXX
+            Return Brocha
         Catch ex As Exception
             ObtenerColor = XBrushes.Transparent
         End Try
