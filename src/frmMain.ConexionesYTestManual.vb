@@ -1,5 +1,4 @@
 Imports System.IO.Ports
-Imports DevComponents.DotNetBar
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form

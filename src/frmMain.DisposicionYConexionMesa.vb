@@ -1,6 +1,4 @@
 Imports System.IO.Ports
-Imports DevComponents.DotNetBar
-Imports DevComponents.DotNetBar.Controls
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form

@@ -1,7 +1,4 @@
 Option Explicit On
-Imports System.ComponentModel
-Imports System.IO.Ports
-Imports System.Text
 Imports System.Threading
 Imports System.Windows.Forms.DataVisualization.Charting
 

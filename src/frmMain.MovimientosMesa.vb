@@ -1,9 +1,3 @@
-Imports System.Data.SqlClient
-Imports DevComponents.DotNetBar2
-Imports DevComponents.DotNetBar
-Imports System.Drawing
-Imports DevComponents.Instrumentation
-
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 

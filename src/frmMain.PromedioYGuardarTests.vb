@@ -1,7 +1,3 @@
-Imports System.IO 'Libreria para acceso a ficheros
-Imports System
-
-
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
@@ -24,7 +20,7 @@ Partial Public Class frmMain
         Try
 
             Dim NumPuntosMinimo As Integer 'determinará sobre que vector se aplica el promedio (habra varias series con el mismo numerodepuntos, pero seleccionamos la primera)
-            Dim TieneMinimo As Boolean = True
+            Dim FaltaMinimo As Boolean = True
 
             If Detectar_IndiceSerie_Seleccionada("", Nothing) = -1 Then
                 MsgBox("No hay ninguna serie seleccionada. No se puede hacer el promedio.", MsgBoxStyle.Information)
@@ -36,55 +32,55 @@ Partial Public Class frmMain
 
 
             'Obtenemos número mínimo de puntos y posición en el vector de series del primer vector con ese número de puntos
-            Dim Postmin As Integer = -1
-            Dim cont As String = Modo_TestActual()
+            Dim PosSerieBase As Integer = -1
+            Dim ModoActual As String = Modo_TestActual()
             Dim ContadorSeriesActivas As Integer = 0
-            For PosCorreccion As Integer = 0 To VectorDeTests.Count - 1
+            For PosSerie As Integer = 0 To VectorDeTests.Count - 1
                 ' Counts the visible curves of the current mode, picked by name as in the sum
                 ' below, and that count is the divisor of the average below. If none qualifies,
-                ' Postmin stays -1 and VectorDeTests(-1) throws, which ends in the error box of
+                ' PosSerieBase stays -1 and VectorDeTests(-1) throws, which ends in the error box of
                 ' the Catch.
-                If Es_Visible_SerieEnGrid(cont, VectorDeTests(PosCorreccion).NombreDeLaSerie) Then
+                If Es_Visible_SerieEnGrid(ModoActual, VectorDeTests(PosSerie).NombreDeLaSerie) Then
                     ContadorSeriesActivas += 1
-                    If TieneMinimo Then
-                        NumPuntosMinimo = VectorDeTests(PosCorreccion).NumPuntosSerie
-                        Postmin = PosCorreccion
-                        TieneMinimo = False
-                    ElseIf NumPuntosMinimo > VectorDeTests(PosCorreccion).NumPuntosSerie Then
-                        NumPuntosMinimo = VectorDeTests(PosCorreccion).NumPuntosSerie
-                        Postmin = PosCorreccion
+                    If FaltaMinimo Then
+                        NumPuntosMinimo = VectorDeTests(PosSerie).NumPuntosSerie
+                        PosSerieBase = PosSerie
+                        FaltaMinimo = False
+                    ElseIf NumPuntosMinimo > VectorDeTests(PosSerie).NumPuntosSerie Then
+                        NumPuntosMinimo = VectorDeTests(PosSerie).NumPuntosSerie
+                        PosSerieBase = PosSerie
                     End If
                 End If
             Next
 
             'Creamos la serie promedio copiando como base la que tiene el minimo numero de puntpos
             SeriePromedio = New clsSerieTest
-            VectorDeTests(Postmin).Copiar(SeriePromedio)
+            VectorDeTests(PosSerieBase).Copiar(SeriePromedio)
             SeriePromedio.NombreDeLaSerie = "Serie Promedio"
 
             ' Only the first NumPuntosMinimo points are averaged, so the result has the length of
             ' the shortest visible series. Each sum starts from the base series' own value and the
             ' divisor counts it too: base 10 with matches 12 and 14 gives (10 + 12 + 14) / 3 = 12.
             For k As Integer = 0 To NumPuntosMinimo - 1
-                For cont2 As Integer = 0 To VectorDeTests.Count - 1
+                For PosSerie As Integer = 0 To VectorDeTests.Count - 1
                     ' The base series is skipped here because its values already start each sum.
-                    If Not cont2 = Postmin Then
-                        If Es_Visible_SerieEnGrid(cont, VectorDeTests(cont2).NombreDeLaSerie) Then
+                    If Not PosSerie = PosSerieBase Then
+                        If Es_Visible_SerieEnGrid(ModoActual, VectorDeTests(PosSerie).NombreDeLaSerie) Then
                             ' Takes the point of the other series whose angle is nearest to base
                             ' angle k, and ties keep the first. Example: base 10.0 against 9.6 and
                             ' 10.3 picks 10.3 (0.3 against 0.4). Index 0 is read before the loop,
                             ' so each visible series needs at least one angle.
-                            Dim MenorDif As Double = Math.Abs(SeriePromedio.MedidasAngulos(k) - VectorDeTests(cont2).MedidasAngulos(0))
+                            Dim MenorDif As Double = Math.Abs(SeriePromedio.MedidasAngulos(k) - VectorDeTests(PosSerie).MedidasAngulos(0))
                             Dim PosMenorDif As Integer = 0
-                            For k2 As Integer = 1 To VectorDeTests(cont2).MedidasAngulos.Count - 1
-                                If MenorDif > Math.Abs(SeriePromedio.MedidasAngulos(k) - VectorDeTests(cont2).MedidasAngulos(k2)) Then
-                                    MenorDif = Math.Abs(SeriePromedio.MedidasAngulos(k) - VectorDeTests(cont2).MedidasAngulos(k2))
+                            For k2 As Integer = 1 To VectorDeTests(PosSerie).MedidasAngulos.Count - 1
+                                If MenorDif > Math.Abs(SeriePromedio.MedidasAngulos(k) - VectorDeTests(PosSerie).MedidasAngulos(k2)) Then
+                                    MenorDif = Math.Abs(SeriePromedio.MedidasAngulos(k) - VectorDeTests(PosSerie).MedidasAngulos(k2))
                                     PosMenorDif = k2
                                 End If
                             Next
 
                             'Hacemos la suma de iluminancia existente en la serie promedio con la que estamos evaluando para lograr la media aritmetica
-                            SeriePromedio.MedidasIluminancia(k) = SeriePromedio.MedidasIluminancia(k) + VectorDeTests(cont2).MedidasIluminancia(PosMenorDif)
+                            SeriePromedio.MedidasIluminancia(k) = SeriePromedio.MedidasIluminancia(k) + VectorDeTests(PosSerie).MedidasIluminancia(PosMenorDif)
                         End If
                     End If
                 Next
@@ -127,7 +123,7 @@ Partial Public Class frmMain
             txtProm_DTipica.Text = SeriePromedio.DesviacionTipica
             txtProm_NumPtos.Text = SeriePromedio.NumPuntosSerie
             ' Slider value divided by 200, so a value of 1000 shows 5.
-            txtProm_RPM.Text = sldVelocidad.Value * 1 / 200
+            txtProm_RPM.Text = sldVelocidad.Value / 200
             txtProm_Tvuelta.Text = SeriePromedio.TiempoDeVuelta
 
             SeriePromedio.VisualizarDatosTest()
@@ -450,29 +446,29 @@ Partial Public Class frmMain
         Try
 
             Dim CadenaControles As String = ""
-            Dim linea As String = ""
+            Dim ValorControl As String = ""
             Dim Controles() As String = Lista_Controles()
             Dim Control1 As Control = Nothing
 
             For k As Integer = 0 To Controles.Length - 1
                 ' Find also searches nested controls. Index 0 throws when no control has the name,
                 ' and the Catch then returns "" for the whole string, not a partial one.
-                Control1 = Me.Controls.Find(Controles(k).ToString, True)(0)
+                Control1 = Me.Controls.Find(Controles(k), True)(0)
                 If TypeOf (Control1) Is ComboBox Or TypeOf (Control1) Is TextBox Or TypeOf (Control1) Is Label Or TypeOf (Control1) Is MaskedTextBox Then
-                    linea = Control1.Text
+                    ValorControl = Control1.Text
                 ElseIf TypeOf (Control1) Is NumericUpDown Then
-                    linea = DirectCast(Me.Controls.Find(Control1.Name, True)(0), NumericUpDown).Value
+                    ValorControl = DirectCast(Control1, NumericUpDown).Value
                 ElseIf TypeOf (Control1) Is DevComponents.DotNetBar.Controls.Slider Then
-                    linea = DirectCast(Me.Controls.Find(Control1.Name, True)(0), DevComponents.DotNetBar.Controls.Slider).Value
+                    ValorControl = DirectCast(Control1, DevComponents.DotNetBar.Controls.Slider).Value
                 ElseIf TypeOf (Control1) Is CheckBox Then
-                    linea = DirectCast(Me.Controls.Find(Control1.Name, True)(0), CheckBox).Checked
+                    ValorControl = DirectCast(Control1, CheckBox).Checked
                 ElseIf TypeOf (Control1) Is RadioButton Then
-                    linea = DirectCast(Me.Controls.Find(Control1.Name, True)(0), RadioButton).Checked
+                    ValorControl = DirectCast(Control1, RadioButton).Checked
                 End If
                 ' Every value is followed by "#;#", so fields come in Lista_Controles order, one
                 ' per name. Booleans become "True" or "False", and numbers use the current
                 ' culture.
-                CadenaControles &= linea & "#;#"
+                CadenaControles &= ValorControl & "#;#"
             Next
             Extraer_Cadenas_Controles_DivergenciaVertical_ParaTest = CadenaControles
         Catch ex As Exception

@@ -1,10 +1,5 @@
-Imports System.Net.Mail
 Imports System.IO
-Imports System.Data.SqlClient
-Imports DevComponents.DotNetBar
 Imports System.Windows.Forms.DataVisualization.Charting
-Imports System.Drawing.Printing
-Imports System.Security.Cryptography
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
@@ -103,17 +98,16 @@ Partial Public Class frmMain
             lblVelocidad.Text = "0"
 
             ' Leemos los datos del fichero de entrada
-            Dim lines = Split(System.IO.File.ReadAllText(ofdAbrirArchivo.FileName), "%%*%%")
+            Dim Secciones = Split(System.IO.File.ReadAllText(ofdAbrirArchivo.FileName), "%%*%%")
             ' A file without the "%%*%%" separator throws here. The outer handler shows the
             ' message, and the form stays cleared.
-            Dim numtestHv_LeidosDelFichero As String = lines(1)
-            Rellenar_Controles_DivergenciaVertical_DesdeTest(numtestHv_LeidosDelFichero)
+            Rellenar_Controles_DivergenciaVertical_DesdeTest(Secciones(1))
 
             Dim PrimerTestLeido As Boolean = True
-            Dim cual As Integer = -1
+            Dim UltimoTestLeido As Integer = -1
 
             ' Dividimos cada Test
-            Dim Tests_separado As String() = Split(lines(0), "@@*@@")
+            Dim Tests_separado As String() = Split(Secciones(0), "@@*@@")
             ' The first section needs at least three "@@*@@" separators, giving four parts. Part 0
             ' is the horizontal test and parts 1 to 3 are the vertical tests. Fewer parts throw at
             ' the missing index.
@@ -227,23 +221,23 @@ Partial Public Class frmMain
                             End Try
 
                             ' Nombre serie y Fecha
-                            Dim fechaa() As String
-                            Dim fecha As DateTime
-                            Dim fechab() As String
-                            Dim fecha1 As DateTime
+                            Dim PartesInicio() As String
+                            Dim InicioVuelta As DateTime
+                            Dim PartesFin() As String
+                            Dim FinVuelta As DateTime
                             cabecera = Split(datos(1), vbTab)
                             VectorDeTests(serie).NombreDeLaSerie = cabecera(0)
-                            fechaa = Split(cabecera(1), ":")
+                            PartesInicio = Split(cabecera(1), ":")
                             ' The seventh time field holds milliseconds in its first three digits
                             ' and extra 100 ns ticks in the next four. For example, "1234567"
                             ' gives 123 ms plus 4567 ticks, about 0.46 ms more.
-                            fecha = New DateTime(CInt(fechaa(0)), CInt(fechaa(1)), CInt(fechaa(2)), CInt(fechaa(3)), CInt(fechaa(4)), CInt(fechaa(5)), CInt(Mid(fechaa(6), 1, 3)))
-                            fecha = fecha.AddTicks(CInt(Mid(fechaa(6), 4, 4)))
-                            VectorDeTests(serie).HoraInicioVuelta = fecha
-                            fechab = Split(cabecera(2), ":")
-                            fecha1 = New DateTime(CInt(fechab(0)), CInt(fechab(1)), CInt(fechab(2)), CInt(fechab(3)), CInt(fechab(4)), CInt(fechab(5)), CInt(Mid(fechab(6), 1, 3)))
-                            fecha1 = fecha1.AddTicks(CInt(Mid(fechab(6), 4, 4)))
-                            VectorDeTests(serie).HoraFinVuelta = fecha1
+                            InicioVuelta = New DateTime(CInt(PartesInicio(0)), CInt(PartesInicio(1)), CInt(PartesInicio(2)), CInt(PartesInicio(3)), CInt(PartesInicio(4)), CInt(PartesInicio(5)), CInt(Mid(PartesInicio(6), 1, 3)))
+                            InicioVuelta = InicioVuelta.AddTicks(CInt(Mid(PartesInicio(6), 4, 4)))
+                            VectorDeTests(serie).HoraInicioVuelta = InicioVuelta
+                            PartesFin = Split(cabecera(2), ":")
+                            FinVuelta = New DateTime(CInt(PartesFin(0)), CInt(PartesFin(1)), CInt(PartesFin(2)), CInt(PartesFin(3)), CInt(PartesFin(4)), CInt(PartesFin(5)), CInt(Mid(PartesFin(6), 1, 3)))
+                            FinVuelta = FinVuelta.AddTicks(CInt(Mid(PartesFin(6), 4, 4)))
+                            VectorDeTests(serie).HoraFinVuelta = FinVuelta
 
                             ' Datos del test
                             Dim datos_puntos() As String
@@ -312,7 +306,7 @@ Partial Public Class frmMain
                     End If
                     ' Remembers the last non-empty section, which decides the tab or radio button
                     ' shown at the end.
-                    cual = numtest
+                    UltimoTestLeido = numtest
                 End If
             Next
 
@@ -332,7 +326,7 @@ Partial Public Class frmMain
             End If
 
             ' Ponemos visible el último test leído (si al menos hay un test presente)
-            Select Case cual
+            Select Case UltimoTestLeido
                 Case 0
                     sTabHorizontal.Visible = True
                     SuperTabControl1.SelectedTab = sTabHorizontal
@@ -383,13 +377,13 @@ Partial Public Class frmMain
             For i = 0 To Math.Min(Lista.Length - 1, Trozos.Length - 1)
                 ' A name not found on the form throws here, which stops the loop for all later
                 ' controls.
-                otroControl = Controls.Find(Lista(i).ToString, True)(0)
+                otroControl = Controls.Find(Lista(i), True)(0)
 
                 If TypeOf otroControl Is ComboBox Or TypeOf otroControl Is TextBox Or TypeOf otroControl Is Label Or TypeOf otroControl Is MaskedTextBox Then
                     otroControl.Text = CorreccionDecimal(Trozos(i))
 
                 ElseIf TypeOf otroControl Is NumericUpDown Then
-                    Dim otroControl_NumericUpDown As NumericUpDown = Controls.Find(otroControl.Name, True)(0)
+                    Dim otroControl_NumericUpDown As NumericUpDown = otroControl
                     ' Non-numeric text sets the control to 0.
                     If Not IsNumeric(Trozos(i)) Then
                         otroControl_NumericUpDown.Value = 0
@@ -398,17 +392,17 @@ Partial Public Class frmMain
                     End If
 
                 ElseIf TypeOf otroControl Is CheckBox Then
-                    Dim otroControl_CheckBox As CheckBox = Controls.Find(otroControl.Name, True)(0)
+                    Dim otroControl_CheckBox As CheckBox = otroControl
                     ' The text is converted by VB to Boolean. "True", "False" or a number work,
                     ' and other text throws and ends the loop.
                     otroControl_CheckBox.Checked = Trozos(i)
 
                 ElseIf TypeOf otroControl Is RadioButton Then
-                    Dim otroControl_RadioButton As RadioButton = Controls.Find(otroControl.Name, True)(0)
+                    Dim otroControl_RadioButton As RadioButton = otroControl
                     otroControl_RadioButton.Checked = Trozos(i)
 
                 ElseIf TypeOf otroControl Is DevComponents.DotNetBar.Controls.Slider Then
-                    Dim otroControl_Slider As DevComponents.DotNetBar.Controls.Slider = Controls.Find(otroControl.Name, True)(0)
+                    Dim otroControl_Slider As DevComponents.DotNetBar.Controls.Slider = otroControl
                     otroControl_Slider.Value = CorreccionDecimal(Trozos(i))
                 End If
             Next
@@ -420,25 +414,25 @@ Partial Public Class frmMain
 
     Private Sub MostrarPuntosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MostrarPuntosToolStripMenuItem.Click
         Try
-            Dim cv As Integer = 0
+            Dim EstiloMarcador As MarkerStyle = MarkerStyle.None
             ' Uses Checked as it stands when the handler runs. Only series already on the four
             ' charts are changed.
             If MostrarPuntosToolStripMenuItem.Checked Then
-                cv = 2
+                EstiloMarcador = MarkerStyle.Circle
             ElseIf MostrarPuntosToolStripMenuItem.Checked = False Then
-                cv = DataVisualization.Charting.MarkerStyle.None
+                EstiloMarcador = DataVisualization.Charting.MarkerStyle.None
             End If
             For i = 0 To chartTest.Series.Count - 1
-                chartTest.Series(i).MarkerStyle = cv
+                chartTest.Series(i).MarkerStyle = EstiloMarcador
             Next
             For i = 0 To ChartVertical1.Series.Count - 1
-                ChartVertical1.Series(i).MarkerStyle = cv
+                ChartVertical1.Series(i).MarkerStyle = EstiloMarcador
             Next
             For i = 0 To ChartVertical2.Series.Count - 1
-                ChartVertical2.Series(i).MarkerStyle = cv
+                ChartVertical2.Series(i).MarkerStyle = EstiloMarcador
             Next
             For i = 0 To ChartVertical3.Series.Count - 1
-                ChartVertical3.Series(i).MarkerStyle = cv
+                ChartVertical3.Series(i).MarkerStyle = EstiloMarcador
             Next
         Catch ex As Exception
             System.Console.WriteLine("Error en MostrarPuntosToolStripMenuItem_Click. Error: " & ex.Message)
@@ -488,19 +482,19 @@ Partial Public Class frmMain
             Linea3ToolStripMenuItem.Checked = False
             Linea4ToolStripMenuItem.Checked = False
             sender.Checked = True
-            Dim CodMenu = sender.name.ToString.Replace("Linea", "").Replace("ToolStripMenuItem", "")
-            If IsNumeric(CodMenu) Then
+            Dim AnchoLinea = sender.name.ToString.Replace("Linea", "").Replace("ToolStripMenuItem", "")
+            If IsNumeric(AnchoLinea) Then
                 For i = 0 To chartTest.Series.Count - 1
-                    chartTest.Series(i).BorderWidth = CInt(CodMenu)
+                    chartTest.Series(i).BorderWidth = CInt(AnchoLinea)
                 Next
                 For i = 0 To ChartVertical1.Series.Count - 1
-                    ChartVertical1.Series(i).BorderWidth = CInt(CodMenu)
+                    ChartVertical1.Series(i).BorderWidth = CInt(AnchoLinea)
                 Next
                 For i = 0 To ChartVertical2.Series.Count - 1
-                    ChartVertical2.Series(i).BorderWidth = CInt(CodMenu)
+                    ChartVertical2.Series(i).BorderWidth = CInt(AnchoLinea)
                 Next
                 For i = 0 To ChartVertical3.Series.Count - 1
-                    ChartVertical3.Series(i).BorderWidth = CInt(CodMenu)
+                    ChartVertical3.Series(i).BorderWidth = CInt(AnchoLinea)
                 Next
             End If
         Catch ex As Exception
@@ -521,17 +515,17 @@ Partial Public Class frmMain
                 nuevoFichero = SaveFileDialog1.FileName
                 If nuevoFichero <> "" Then
                     ' Now is formatted with the current culture.
-                    Dim sChain As String = "Nombre Test: " & txtIDTest.Text & " - " & "Fecha: " & Now & vbCrLf
+                    Dim CadenaSalida As String = "Nombre Test: " & txtIDTest.Text & " - " & "Fecha: " & Now & vbCrLf
                     ' Fields are tab-separated even when the .csv filter is chosen.
-                    sChain = sChain & "Modo" & vbTab & "Serie" & vbTab & "Nº puntos" & vbTab & "Máx" & vbTab & "Min" & vbTab & "Media" & vbTab & "Mediana" & vbTab & "Percentil" & vbTab & "Desviación" & vbTab & "RPM" & vbTab & "T. vuelta" & vbCrLf
+                    CadenaSalida = CadenaSalida & "Modo" & vbTab & "Serie" & vbTab & "Nº puntos" & vbTab & "Máx" & vbTab & "Min" & vbTab & "Media" & vbTab & "Mediana" & vbTab & "Percentil" & vbTab & "Desviación" & vbTab & "RPM" & vbTab & "T. vuelta" & vbCrLf
                     For fila = 0 To dgvResultados.Rows.Count - 1
-                        sChain = sChain & dgvResultados.Rows(fila).Cells("cModo").Value & vbTab & dgvResultados.Rows(fila).Cells("cNombre").Value & vbTab & dgvResultados.Rows(fila).Cells("cNumPtos").Value & vbTab & dgvResultados.Rows(fila).Cells("cMax").Value & vbTab & dgvResultados.Rows(fila).Cells("cMin").Value & vbTab & dgvResultados.Rows(fila).Cells("cMedia").Value & vbTab & dgvResultados.Rows(fila).Cells("cMediana").Value & vbTab & dgvResultados.Rows(fila).Cells("cPercentil").Value & vbTab & dgvResultados.Rows(fila).Cells("cDesTip").Value & vbTab & dgvResultados.Rows(fila).Cells("cRPM").Value & vbTab & dgvResultados.Rows(fila).Cells("cTVuelta").Value & vbCrLf
+                        CadenaSalida = CadenaSalida & dgvResultados.Rows(fila).Cells("cModo").Value & vbTab & dgvResultados.Rows(fila).Cells("cNombre").Value & vbTab & dgvResultados.Rows(fila).Cells("cNumPtos").Value & vbTab & dgvResultados.Rows(fila).Cells("cMax").Value & vbTab & dgvResultados.Rows(fila).Cells("cMin").Value & vbTab & dgvResultados.Rows(fila).Cells("cMedia").Value & vbTab & dgvResultados.Rows(fila).Cells("cMediana").Value & vbTab & dgvResultados.Rows(fila).Cells("cPercentil").Value & vbTab & dgvResultados.Rows(fila).Cells("cDesTip").Value & vbTab & dgvResultados.Rows(fila).Cells("cRPM").Value & vbTab & dgvResultados.Rows(fila).Cells("cTVuelta").Value & vbCrLf
                     Next
                     ' An existing file is overwritten.
                     Dim writer = New StreamWriter(nuevoFichero)
                     ' WriteLine adds one more line break after the final vbCrLf, so the file ends
                     ' with a blank line.
-                    writer.WriteLine(sChain)
+                    writer.WriteLine(CadenaSalida)
                     writer.Close()
                 End If
             End If

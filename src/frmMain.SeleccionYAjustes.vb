@@ -1,6 +1,3 @@
-Imports System.Drawing.Printing
-Imports System.Runtime.InteropServices
-Imports DevComponents.DotNetBar.SuperGrid.Style
 Imports System.Windows.Forms.DataVisualization.Charting
 
 Partial Public Class frmMain

@@ -1,11 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports Galvinia.mod_S310
-Imports System.IO.Ports
-Imports System.Drawing.Printing
-Imports Galvinia.ModPrincipal
-
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 

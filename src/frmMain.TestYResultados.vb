@@ -1,23 +1,5 @@
 Option Explicit On
 
-Imports System.IO.Ports
-Imports System.Math
-Imports System.Windows.Forms.DataVisualization.Charting
-Imports System.Threading.Thread
-Imports System.ComponentModel
-
-Imports DevComponents.DotNetBar
-Imports DevComponents.Editors
-Imports DevComponents.DotNetBar.Controls
-
-Imports PdfSharp
-Imports PdfSharp.Pdf
-Imports PdfSharp.Fonts
-
-Imports System.Runtime.InteropServices
-
-
-
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 

@@ -1,12 +1,5 @@
-Imports System.Drawing.Drawing2D
 Imports System.Threading
 Imports System.IO.Ports
-Imports DevComponents.DotNetBar
-Imports System.Media
-Imports System.Windows.Forms.DataVisualization.Charting
-Imports System.Net.Mail
-Imports Microsoft.Win32
-Imports System.Drawing.Printing
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
