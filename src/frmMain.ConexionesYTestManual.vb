@@ -13,7 +13,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Bloqueo de la mesa  hasta que se cumplen 3 ciclos seguidos sin movimiento y mesa en destino
     ''' </summary>
-    Private Function EsperarLlegarDestinoV2(PosDestino As Decimal) As Boolean
+    Private Function EsperarLlegarDestino(PosDestino As Decimal) As Boolean
         'Nos quedamos hasta que posicione bien la mesa. 
         'La mesa puede cambiar de estado desde movimiento activado -> Posicionando +destino ok -> finalizado
         'Cuando finaliza de posicionar a veces envía más de una vez la orden de posicionado
@@ -203,7 +203,7 @@ L0:
                 Return True
             End If
 
-            If EsperarLlegarDestinoV2(ANGULO_INICIO) = False Then Return False
+            If EsperarLlegarDestino(ANGULO_INICIO) = False Then Return False
 
             Dim PosicionReal As Decimal = ActualizarEstadoRealMesa()
 
@@ -455,7 +455,7 @@ L0:
 
     Private Sub EJECUTAR_TEST_MANUAL()
         Try
-            Dim MedidaFotome As MedidaFotometro
+            Dim MedidaFotometroActual As MedidaFotometro
 
             Dim ContadorMedidas As Integer = 0 'Cuantas medidas hay en la gráfica actual.
 
@@ -479,16 +479,16 @@ L0:
             Dim POS_ACTUAL As Decimal
 
             'Colocamos a la mesa en columna en la posición a
-            Dim COL_MESA As Byte
-            COL_MESA = 0
+            Dim IndiceSerie As Byte
+            IndiceSerie = 0
 
             'Si el test no es horizonal, sólo inicializará el vector 0
-            ReDim VectorDeTests(COL_MESA) ' A manual test records a single series.
-            VectorDeTests(COL_MESA) = New clsSerieTest
-            VectorDeTests(COL_MESA).HoraInicioVuelta = Now
-            VectorDeTests(COL_MESA).NombreDeLaSerie = "Serie " & COL_MESA
+            ReDim VectorDeTests(IndiceSerie) ' A manual test records a single series.
+            VectorDeTests(IndiceSerie) = New clsSerieTest
+            VectorDeTests(IndiceSerie).HoraInicioVuelta = Now
+            VectorDeTests(IndiceSerie).NombreDeLaSerie = "Serie " & IndiceSerie
 
-            lblNumVuelta.Text = COL_MESA + 1
+            lblNumVuelta.Text = IndiceSerie + 1
             lblProgresoTest.Text = "Test iniciado"
             ContadorMedidas = 0
 
@@ -505,7 +505,7 @@ L0:
                 Delay(250)
 
                 'Realizamos la medida:
-                MedidaFotome = TomarMedidaFotometroV2()
+                MedidaFotometroActual = TomarMedidaFotometro()
                 'Actualizamos:
                 POS_ACTUAL = ActualizarEstadoRealMesa()
 
@@ -517,7 +517,7 @@ L0:
                     Exit Sub
                 End If
 
-                If MedidaFotome.ResultadoMedicion = True And POS_ACTUAL >= 0 Then
+                If MedidaFotometroActual.ResultadoMedicion = True And POS_ACTUAL >= 0 Then
                     ContadorMedidas = ContadorMedidas + 1
                     lblNumMedidas.Text = ContadorMedidas
                     My.Application.DoEvents()
@@ -526,12 +526,12 @@ L0:
                         ' The value and the angle go in through separate calls. Both must be added
                         ' for every accepted reading so the two lists stay the same length and
                         ' paired by index.
-                        VectorDeTests(COL_MESA).AddValorYIluminancia(Convert.ToDouble(MedidaFotome.Cd))
+                        VectorDeTests(IndiceSerie).AddValorYIluminancia(Convert.ToDouble(MedidaFotometroActual.Cd))
                     Else
-                        VectorDeTests(COL_MESA).AddValorYIluminancia(Convert.ToDouble(MedidaFotome.Lux))
+                        VectorDeTests(IndiceSerie).AddValorYIluminancia(Convert.ToDouble(MedidaFotometroActual.Lux))
                     End If
 
-                    VectorDeTests(COL_MESA).AddValorAngulo(POS_ACTUAL)
+                    VectorDeTests(IndiceSerie).AddValorAngulo(POS_ACTUAL)
 
                     'Previsualización del punto añadido:
                     VectorDeTests(0).VisualizarDatosTest_Previsualizacion(VectorDeTests(0).CTE_PREVISUALIZACION_ADD_PTO)
@@ -540,7 +540,7 @@ L0:
 
             ' The order matters: the series is closed, then sorted, then the repeated last point
             ' is removed, and only then is the chart refreshed and analysed.
-            VectorDeTests(COL_MESA).HoraFinVuelta = Now
+            VectorDeTests(IndiceSerie).HoraFinVuelta = Now
             'Comprobamos que las series visualizadas cumplen el ordenamiento correcto de resultados erroneos
             VectorDeTests(0).VisualizarDatosTest_Previsualizacion(VectorDeTests(0).CTE_PREVISUALIZACION_ORDENAR_SERIE)
             'Borramos el último punto repetido del test realizado así como el valor último del vector de series en ángulo y y iluminancia

@@ -9,33 +9,33 @@ Partial Public Class frmMain
     ''' mode as one large chart with the info column on the right. It is skipped while the form is
     ''' hidden. Exceptions are swallowed, so a failed step leaves the layout half applied.
     ''' </summary>
-    Private Sub SuperTabControlPanel2_Resize(sender As Object, e As EventArgs) Handles Supertabpanel_Vertical.Resize, chkTestSectorial.CheckedChanged
+    Private Sub Supertabpanel_Vertical_Resize(sender As Object, e As EventArgs) Handles Supertabpanel_Vertical.Resize, chkTestSectorial.CheckedChanged
         Try
             If Me.Visible Then
-                ' AnchoMitad holds half the tab height and AltoMitad half its width. The Double
-                ' quotient is rounded to even when stored, so 601/2 gives 300 and 603/2 gives 302.
-                Dim AnchoMitad As Integer = Supertabpanel_Vertical.Height / 2
-                Dim AltoMitad As Integer = Supertabpanel_Vertical.Width / 2
+                ' The Double quotient is rounded to even when stored, so 601/2 gives 300 and 603/2
+                ' gives 302.
+                Dim AltoMitad As Integer = Supertabpanel_Vertical.Height / 2
+                Dim AnchoMitad As Integer = Supertabpanel_Vertical.Width / 2
                 Dim ProporcionRecorte As Double = 0.9242424242424242
                 'Posicionamiento de los gráficos pequeños (tab vertical 2)
                 'y posicionamiento del gráfico grande (tab vertical 1)
                 If chkTestSectorial.Checked = False Then
                     pnlChartV1.Left = 0
                     pnlChartV1.Top = 0
-                    pnlChartV1.Width = AltoMitad
-                    pnlChartV1.Height = AnchoMitad
+                    pnlChartV1.Width = AnchoMitad
+                    pnlChartV1.Height = AltoMitad
                     pnlChartV2.Left = 0
-                    pnlChartV2.Top = AnchoMitad
-                    pnlChartV2.Width = AltoMitad
-                    pnlChartV2.Height = AnchoMitad
-                    pnlChartV3.Left = AltoMitad
-                    pnlChartV3.Top = AnchoMitad
-                    pnlChartV3.Width = AltoMitad
-                    pnlChartV3.Height = AnchoMitad
-                    pnlVertInfo.Left = AltoMitad
+                    pnlChartV2.Top = AltoMitad
+                    pnlChartV2.Width = AnchoMitad
+                    pnlChartV2.Height = AltoMitad
+                    pnlChartV3.Left = AnchoMitad
+                    pnlChartV3.Top = AltoMitad
+                    pnlChartV3.Width = AnchoMitad
+                    pnlChartV3.Height = AltoMitad
+                    pnlVertInfo.Left = AnchoMitad
                     pnlVertInfo.Top = 0
-                    pnlVertInfo.Width = AltoMitad
-                    pnlVertInfo.Height = AnchoMitad
+                    pnlVertInfo.Width = AnchoMitad
+                    pnlVertInfo.Height = AltoMitad
                     pnlInfoIzq.Left = 5
                     pnlInfoIzq.Top = 4
                     ' Must run after pnlVertInfo is sized and before pnlInfoIzq, whose size reads
@@ -44,7 +44,7 @@ Partial Public Class frmMain
                     ' pnlInfoIzq keeps at least 186 px of width and 261 px of height, even when
                     ' that overflows its cell.
                     pnlInfoIzq.Width = Math.Max(186, pnlVertInfo.Width - pboxColor.Width - 20)
-                    pnlInfoIzq.Height = Math.Max(AnchoMitad - 10, Math.Max(186 + 75, pboxColor.Height))
+                    pnlInfoIzq.Height = Math.Max(AltoMitad - 10, Math.Max(186 + 75, pboxColor.Height))
                     ' Runs on every resize, so test 1 is reselected and txtTestVertTextoLibre_1 is
                     ' reset each time.
                     Ocultar_Controles_Test_Sectorial(False)
@@ -56,7 +56,7 @@ Partial Public Class frmMain
                     pboxColor.Width = Supertabpanel_Vertical.Width / 3.47
                     pboxColor.Height = pboxColor.Width / ProporcionRecorte
                     pnlInfoIzq.Width = Math.Max(186, pboxColor.Width)
-                    pnlVertInfo.Height = AnchoMitad * 2 - 40
+                    pnlVertInfo.Height = AltoMitad * 2 - 40
                     pnlVertInfo.Left = Supertabpanel_Vertical.Width - pnlInfoIzq.Width
                     pnlVertInfo.Width = Math.Max(186, pboxColor.Width)
                     pnlInfoIzq.Left = 0
@@ -69,14 +69,14 @@ Partial Public Class frmMain
                     pnlVertInfo.Left = Supertabpanel_Vertical.Width - Math.Max(186 + 75, pnlInfoIzq.Width) - 10
                     pnlChartV1.Left = 0
                     pnlChartV1.Top = 0
-                    pnlChartV1.Width = AltoMitad
-                    pnlChartV1.Height = AnchoMitad
+                    pnlChartV1.Width = AnchoMitad
+                    pnlChartV1.Height = AltoMitad
                     ' The chart takes the width left of the info panel, with a 30 px gap.
-                    pnlChartV1.Width = AltoMitad * 2 - pnlVertInfo.Width - 30
+                    pnlChartV1.Width = AnchoMitad * 2 - pnlVertInfo.Width - 30
                     ' Height scales by the same factor as width, keeping the quarter-cell aspect.
                     ' With a 1000x600 tab and a 700 px width, 300 / (500/700) = 420.
-                    Dim proporcion As Double = CDbl(AltoMitad) / CDbl(pnlChartV1.Width)
-                    pnlChartV1.Height = AnchoMitad / proporcion
+                    Dim proporcion As Double = CDbl(AnchoMitad) / CDbl(pnlChartV1.Width)
+                    pnlChartV1.Height = AltoMitad / proporcion
                     Ocultar_Controles_Test_Sectorial(True)
                 End If
                 If chkTestSectorial.Checked Then
@@ -191,8 +191,6 @@ Partial Public Class frmMain
             Dim Actualizar As Boolean = False
             Dim AnchoMaximo As Integer = Supertabpanel_Vertical.Width
             Dim AltoMaximo As Integer = Supertabpanel_Vertical.Height
-            Dim AnchoMitad As Integer = Supertabpanel_Vertical.Width / 2
-            Dim AltoMitad As Integer = Supertabpanel_Vertical.Height / 2
 
 
             Select Case sender.name
@@ -254,7 +252,7 @@ Partial Public Class frmMain
 
             If Actualizar Then
                 ' Restoring re-runs the whole grid layout rather than remembering the old bounds.
-                SuperTabControlPanel2_Resize(Nothing, Nothing)
+                Supertabpanel_Vertical_Resize(Nothing, Nothing)
             End If
 
         Catch ex As Exception
@@ -487,7 +485,7 @@ Falla:
                 End If
             Else
                 mvarRespuestaLogMesa = ""
-                Dim r As String = EnviarTramaStr_EsperarRespuesta("LOG OFF", 500)
+                EnviarTramaStr_EsperarRespuesta("LOG OFF", 500)
                 If mvarRespuestaLogMesa.ToUpper.Contains("OK") Then
                     RemoveHandler ComMotor.DataReceived, AddressOf ComMotor_DataReceived
                     Me.Cursor = Cursors.Default
@@ -530,9 +528,8 @@ Falla:
     ''' </summary>
     Public Sub Delay(ByVal ms As Integer)
         Try
-            Dim thyFin As Date = Now()
-            thyFin = Now.AddMilliseconds(ms)
-            Do While Now < thyFin
+            Dim deadline As Date = Now.AddMilliseconds(ms)
+            Do While Now < deadline
                 Application.DoEvents()
             Loop
         Catch ex As Exception

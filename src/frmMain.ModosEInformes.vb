@@ -87,8 +87,8 @@ Partial Public Class frmMain
     Public Sub TomarMedidasModoContinuo()
         Try
             Do While mvarModoInterrogacionContinua = True
-                TomarMedidaFotometroV2()
-                ' Readings are spaced by this 500 ms plus the time TomarMedidaFotometroV2 takes.
+                TomarMedidaFotometro()
+                ' Readings are spaced by this 500 ms plus the time TomarMedidaFotometro takes.
                 System.Threading.Thread.Sleep(500)
             Loop
         Catch ex As Exception
@@ -316,7 +316,7 @@ Partial Public Class frmMain
             dgvResultados.Rows.Clear()
 
             ' BorrarInfo_RelativaPromedio is called once with mvarNumTestVertical at each of 0 to
-            ' 3. The value saved at 301 is restored afterwards.
+            ' 3. The value saved in valTestVert is restored afterwards.
             mvarNumTestVertical = 0 'TestHorizontal
             BorrarInfo_RelativaPromedio()
             mvarNumTestVertical = 1 'Test 1
@@ -525,7 +525,7 @@ Partial Public Class frmMain
             ' The array stays Nothing when the file is missing, and then no reading is taken and
             ' no message is shown.
             If Not IsNothing(mvarMiTramaFicticia) Then
-                TomarMedidaFotometroV2()
+                TomarMedidaFotometro()
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
@@ -551,7 +551,7 @@ Partial Public Class frmMain
                     ' run this handler again and set the text back to "N muest.", which ends the
                     ' loop on the UI thread.
                     Do While btnNmuestras.Text = "Fin"
-                        TomarMedidaFotometroV2()
+                        TomarMedidaFotometro()
                         System.Windows.Forms.Application.DoEvents()
                     Loop
 

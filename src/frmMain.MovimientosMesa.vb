@@ -79,7 +79,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub btnParar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPararMesa.Click
+    Private Sub btnPararMesa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPararMesa.Click
         EnviarTramaStr_EsperarRespuesta("STOP", 10)
         EnviarTramaStr_EsperarRespuesta("OPMODE 8", 10)
         ' The flag is cleared only after STOP and OPMODE 8 are sent, so a move loop ending on this
@@ -93,13 +93,13 @@ Partial Public Class frmMain
         btnPararMesa.Enabled = True
         kncPosicionMesa.Enabled = True
         S310_Mover_a_Home()
-        EsperarLlegarDestinoV2(0)
+        EsperarLlegarDestino(0)
         HabilitarControlesMesa(True)
     End Sub
 
     Private Sub btnEstablecerPosicionCeroRelativo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEstablecerPosicionCeroRelativo.Click
 
-        Dim cantidadMoverV1 As Decimal = 0
+        Dim cantidadMover As Decimal = 0
         Try
 
             If MsgBox("Se va a establecer la posición actual como el nuevo cero relativo" & vbCrLf &
@@ -107,7 +107,7 @@ Partial Public Class frmMain
 
 
             'CALCULAR POSICION restante, PARA SABER CUANTO ROTAR
-            cantidadMoverV1 = S310_PosicionActualMesa()
+            cantidadMover = S310_PosicionActualMesa()
 
             If Not S310_SetReferenciaHome(0) Then
                 MsgBox("Error en al enviar la orden")
@@ -116,9 +116,9 @@ Partial Public Class frmMain
                 ' -1 means the physical zero is in use, so the offset starts fresh. Otherwise
                 ' offsets add up with one wrap: 300 plus 90 gives 390, which becomes 30.
                 If PosicionAbsolutaVsRelativa = -1 Then
-                    PosicionAbsolutaVsRelativa = cantidadMoverV1
+                    PosicionAbsolutaVsRelativa = cantidadMover
                 Else
-                    PosicionAbsolutaVsRelativa += cantidadMoverV1
+                    PosicionAbsolutaVsRelativa += cantidadMover
                     If PosicionAbsolutaVsRelativa >= 360 Then
                         PosicionAbsolutaVsRelativa = PosicionAbsolutaVsRelativa - 360 'por si al sumar se pasa de 360
                     End If
@@ -150,7 +150,7 @@ Partial Public Class frmMain
                 Me.lblAnguloAbsoluto.Visible = False
 
                 S310_Mover_a_Home()
-                EsperarLlegarDestinoV2(0)
+                EsperarLlegarDestino(0)
             End If
         Catch ex As Exception
             MsgBox("Error al establecer la posición de inicio: " & Err.Description, MsgBoxStyle.Critical, "Error")
@@ -187,7 +187,7 @@ Partial Public Class frmMain
             kncPosicionMesa.Enabled = True
             ' The handler waits for arrival only when the absolute move was accepted.
             If S310_Posicionar_With_Task_Absoluto(kncPosicionMesa.Value, sldVelocidad.Value, sldSegundosRampas.Value, 0) Then
-                EsperarLlegarDestinoV2(kncPosicionMesa.Value)
+                EsperarLlegarDestino(kncPosicionMesa.Value)
             End If
 
             HabilitarControlesMesa(True)
@@ -206,7 +206,7 @@ Partial Public Class frmMain
             kncPosicionMesa.Enabled = True
             Dim destino As Decimal = 0
             ' The current angle is the base for the expected destination that
-            ' EsperarLlegarDestinoV2 waits on.
+            ' EsperarLlegarDestino waits on.
             destino = ActualizarEstadoRealMesa()
 
 
@@ -244,7 +244,7 @@ Partial Public Class frmMain
                     destino = destino - 0.01
                     If destino < 0 Then destino = 360 - Math.Abs(destino)
             End Select
-            EsperarLlegarDestinoV2(destino)
+            EsperarLlegarDestino(destino)
             ' After arrival the display is refreshed from a fresh reading instead of the computed
             ' destination.
             lnkActualizarPosicionMesa_LinkClicked(Nothing, Nothing)

@@ -29,7 +29,6 @@ Partial Public Class frmMain
                 ' back to its default colours before the value is set.
                 kncPosicionMesa.KnobColor.KnobIndicatorPointerBorderColor = Nothing
                 kncPosicionMesa.KnobColor.KnobIndicatorPointerColor = Nothing
-                kncPosicionMesa.KnobColor.KnobIndicatorPointerBorderColor = Nothing
                 kncPosicionMesa.Value = posActual
             End If
             ' In manual mode the label holds only the position; the automatic branch starts it from
@@ -424,7 +423,7 @@ Partial Public Class frmMain
             Dim mvarMedicionFotometro As MedidaFotometro 'Valor nuevo leido en el fotómetro
             Dim mvarIndiceDeMedidaActual As Integer = 0 'Registra el la lectura tomando en la de medicion
             Dim mvarAnguloTeoricoActual As Decimal 'Angulo actual teório en el que se ha posicionado la mesa
-            Dim mvarSoloParaRegistrarAnguloTeorico As Decimal = 0 'Variable de soporte que registra el ángulo teòrico de manera acumulado
+            Dim mvarAnguloTeoricoAcumulado As Decimal = 0 'Variable de soporte que registra el ángulo teòrico de manera acumulado
             Dim mvarRealPosicionActual As Decimal 'Posición actual según estado de IOs de la mesa
             Dim mvarAnguloFinal As Decimal 'Angulo al que se quiere llegar después de dar la vuelta
             Dim mvarIncrementoPaso As Decimal
@@ -443,11 +442,11 @@ Partial Public Class frmMain
                 Exit Sub
             End If
 
-            'ID A POR EL OFFSET (EL TIPO DE TEST)
+            'POR EL OFFSET (EL TIPO DE TEST)
             If ModPrincipal.mvarTipoTest = "Horz." Then
                 mvarAnguloOffset = 360 'Si es test horizontal el ángulo máximo a recorrer para cada medida es el de vuelta entera (360º). El Offset no se requiere ya que siempre medimos a 180º
                 mvarAnguloFinal = 0
-                mvarSoloParaRegistrarAnguloTeorico = 0
+                mvarAnguloTeoricoAcumulado = 0
             Else
                 'Test vertical, determinar en cual de los 3 ángulos vamos a medir y si es a 180º
                 If rbtnTestVert_1.Checked Then
@@ -455,22 +454,22 @@ Partial Public Class frmMain
                     ' Each vertical option sets its own travel and its own starting absolute
                     ' angle. If no option is checked, the offset stays 0, the reading count
                     ' becomes 0 and the check below stops the test.
-                    mvarSoloParaRegistrarAnguloTeorico = ModPrincipal.mvarVectorAngulosTestVertical(0)
+                    mvarAnguloTeoricoAcumulado = ModPrincipal.mvarVectorAngulosTestVertical(0)
                 ElseIf rbtnTestVert_2.Checked Then
                     mvarAnguloOffset = nudTestVert2_Offset.Value  'Offset nos informará del ángulo máximo a recorrer para cada medida en los test verticales
-                    mvarSoloParaRegistrarAnguloTeorico = ModPrincipal.mvarVectorAngulosTestVertical(1)
+                    mvarAnguloTeoricoAcumulado = ModPrincipal.mvarVectorAngulosTestVertical(1)
                 ElseIf rbtnTestVert_3.Checked Then
-                    mvarSoloParaRegistrarAnguloTeorico = ModPrincipal.mvarVectorAngulosTestVertical(2)
+                    mvarAnguloTeoricoAcumulado = ModPrincipal.mvarVectorAngulosTestVertical(2)
                     mvarAnguloOffset = nudTestVert3_Offset.Value  'Offset nos informará del ángulo máximo a recorrer para cada medida en los test verticales
                 End If
                 ' If mvarNumTestVertical is 0 the index is -1, which throws, and the Catch ends
                 ' the test with its general message.
                 mvarAnguloFinal = ModPrincipal.mvarVectorAngulosTestVertical(ModPrincipal.mvarNumTestVertical - 1)
             End If
-            Dim mvarAnguloInicioTest As Decimal = mvarSoloParaRegistrarAnguloTeorico
+            Dim mvarAnguloInicioTest As Decimal = mvarAnguloTeoricoAcumulado
 
 
-            'ID B Calculamos el vector de medidas ( número de datos y la posicion absoluta donde buscar)
+            'Calculamos el vector de medidas ( número de datos y la posicion absoluta donde buscar)
             Dim mvarNumDatosXTest As Integer 'Nos indica el número de mediciones a realizar antes de terminar el test
             ' Decimal is converted to Integer by rounding to even. 360 at 1° gives 360, at 0.1°
             ' gives 3600 and at 0.01° gives 36000. With a configured step of 0.7, 360 / 0.7 =
@@ -504,7 +503,6 @@ Partial Public Class frmMain
                 mvarIncrementoPaso = nudIntervaloPaso.Value
             End If
 
-            'sm86-551
 
             If mvarNumDatosXTest <= 0 Then
                 MessageBox.Show(Me, "Revise el intervalo entre mediciones", "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -515,7 +513,7 @@ Partial Public Class frmMain
             ' One extra reading so the start and the end of the travel are both measured: 360° at
             ' 1° gives 361 readings.
             mvarNumDatosXTest = mvarNumDatosXTest + 1
-            'ID Saltamos NumVuelta
+            'Saltamos NumVuelta
 
             Establecer_Charts_Inactivos(True)
             ' The flag is cleared before the first series so a stop from an earlier test does not
@@ -528,7 +526,7 @@ Partial Public Class frmMain
                 lblProgresoTest.Text = "Posicionando mesa"
                 ' Every turn starts again from the test's start angle, so its absolute targets
                 ' repeat the first turn's.
-                mvarSoloParaRegistrarAnguloTeorico = mvarAnguloInicioTest
+                mvarAnguloTeoricoAcumulado = mvarAnguloInicioTest
                 ' Every series starts from the test origin. If positioning fails, the operator may
                 ' choose to keep going.
                 salida = PosicionarMesaInicioTest()
@@ -548,7 +546,7 @@ Partial Public Class frmMain
 
                 'Si hemos llegado a la posición de inicio informamos y empezamos a vulcar medidas:
 
-                'ID c comenzamos un bucle de medidas que abarcá el numero de medidas a tomar
+                'comenzamos un bucle de medidas que abarcá el numero de medidas a tomar
                 lblProgresoTest.Text = "Test iniciado"
                 ' The reading counter starts again for each series. It counts readings in this
                 ' series, not in the whole test.
@@ -572,12 +570,12 @@ Partial Public Class frmMain
                     End If
 
 
-                    mvarMedicionFotometro = TomarMedidaFotometroV2()
+                    mvarMedicionFotometro = TomarMedidaFotometro()
 
                     If mvarMedicionFotometro.ResultadoMedicion Then
 
 
-                        'id 1.   ' incrementamos el índice de medidas
+                        ' incrementamos el índice de medidas
                         mvarIndiceDeMedidaActual = mvarIndiceDeMedidaActual + 1
                         ' Shown as the readings taken over the readings planned, for example
                         ' 12/361.
@@ -588,7 +586,6 @@ Partial Public Class frmMain
                         ' reading and the base for the relative target.
                         mvarRealPosicionActual = ActualizarEstadoRealMesa()
 
-                        'ID(2)
                         'la ventana pondra el valor Lux o Cd por defecto como está establecido en pantalla principal
                         'Determinaremos con precisión el valor necesario mas adelante,pues tenemos 4 funciones
                         'que se van a ejecutar, dependiendo del tipo de test, vertical/lineal
@@ -613,15 +610,15 @@ Partial Public Class frmMain
                         End If
 
                         'Establecemos el valor de Angulo absoluto
-                        mvarSoloParaRegistrarAnguloTeorico = ((mvarSoloParaRegistrarAnguloTeorico) + mvarIncrementoPaso) Mod 360
+                        mvarAnguloTeoricoAcumulado = ((mvarAnguloTeoricoAcumulado) + mvarIncrementoPaso) Mod 360
 
-                        ' 3. ENVIAR AVANCE A LA MESA e ID(3)
+                        ' ENVIAR AVANCE A LA MESA
                         Dim SalidaAvance As Boolean = False
                         ' Absolute moves go to the accumulated target angle; relative moves go one
                         ' step from wherever the table is. The accumulated target advances in both
                         ' modes.
                         If rbnMovimientoAbsoluto.Checked Then
-                            SalidaAvance = S310_Posicionar_With_Task_Absoluto(mvarSoloParaRegistrarAnguloTeorico, sldVelocidad.Value, sldSegundosRampas.Value, 0)
+                            SalidaAvance = S310_Posicionar_With_Task_Absoluto(mvarAnguloTeoricoAcumulado, sldVelocidad.Value, sldSegundosRampas.Value, 0)
                         Else
                             SalidaAvance = S310_Posicionar_With_Task_Relativo(mvarIncrementoPaso, sldVelocidad.Value, Tipo_Movimiento.Avanzar, sldSegundosRampas.Value, 0)
                         End If
@@ -632,27 +629,25 @@ Partial Public Class frmMain
                             Exit Sub
                         End If
 
-                        'ID 4
                         'Esperamos a llegar al ángulo de destino
                         If rbnMovimientoAbsoluto.Checked Then
                             'espera llegar a punto absoluto
-                            EsperarLlegarDestinoV2(mvarSoloParaRegistrarAnguloTeorico)
+                            EsperarLlegarDestino(mvarAnguloTeoricoAcumulado)
                         Else
                             '12/06/2013 YA NO PASAMOS UNA VARIABLE DE DESTINO PREDEEFINIDO (NO COMO LO HACIMOS EN MOVIMIENTO ABSOLUTO)
                             ''En el caso de avance relativo, mvarRealPosicion hay que recalcularla antes de lanzar esperarLlegarDestino.
                             'Envia punto relativo AVISO DE DESTINO
-                            EsperarLlegarDestinoV2((mvarRealPosicionActual + mvarIncrementoPaso) Mod 360)
+                            EsperarLlegarDestino((mvarRealPosicionActual + mvarIncrementoPaso) Mod 360)
                         End If
 
-                        'INICIO AÑADIR 26-02-13 SM-50
-                        Dim mvarRealPosicionMedidor2 As Decimal
+                        Dim mvarRealPosicionTrasAvance As Decimal
 
                         ' In debug mode the simulated angle has already been advanced, so the
                         ' position check compares against the next step.
                         If MODODEBUG Then
-                            mvarRealPosicionMedidor2 = mvarAnguloTeoricoActual
+                            mvarRealPosicionTrasAvance = mvarAnguloTeoricoActual
                         Else
-                            mvarRealPosicionMedidor2 = ActualizarEstadoRealMesa()
+                            mvarRealPosicionTrasAvance = ActualizarEstadoRealMesa()
                         End If
 
                         '
@@ -664,12 +659,11 @@ Partial Public Class frmMain
                         ' checks against the position read before the move plus one step, wrapped
                         ' at 360.
                         If rbnMovimientoAbsoluto.Checked Then
-                            mvarErrorPosicion = Math.Abs(mvarRealPosicionMedidor2 - mvarSoloParaRegistrarAnguloTeorico)
+                            mvarErrorPosicion = Math.Abs(mvarRealPosicionTrasAvance - mvarAnguloTeoricoAcumulado)
                         Else
-                            mvarErrorPosicion = Math.Abs(mvarRealPosicionMedidor2 - ((mvarRealPosicionActual + mvarIncrementoPaso) Mod 360))
+                            mvarErrorPosicion = Math.Abs(mvarRealPosicionTrasAvance - ((mvarRealPosicionActual + mvarIncrementoPaso) Mod 360))
                         End If
 
-                        'sm86-551
                         If (mvarErrorPosicion <= 0.2) Then
                             Console.WriteLine("Listos para la siguiente medida")
 
@@ -679,7 +673,7 @@ Partial Public Class frmMain
                             ' without a prompt.
                             Console.WriteLine("Fallo al alcanzar la posición de destino")
 
-                            If (chkVerificarPosicionDestino.Checked = True) AndAlso (MessageBox.Show(Me, "La posición actual (" & mvarRealPosicionMedidor2.ToString & ") es diferente a la deseada (" & ((mvarRealPosicionActual + mvarIncrementoPaso) Mod 360).ToString & ")" & vbCrLf & "¿Desea continuar con el test?", "Test comprometido", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No) Then
+                            If (chkVerificarPosicionDestino.Checked = True) AndAlso (MessageBox.Show(Me, "La posición actual (" & mvarRealPosicionTrasAvance.ToString & ") es diferente a la deseada (" & ((mvarRealPosicionActual + mvarIncrementoPaso) Mod 360).ToString & ")" & vbCrLf & "¿Desea continuar con el test?", "Test comprometido", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No) Then
 
                                 btnPararTest_Click(Nothing, Nothing)
                                 Exit Sub
@@ -689,7 +683,6 @@ Partial Public Class frmMain
                         End If
 
                     Else
-                        'sm86-551
                         MessageBox.Show(Me, "Revise la conexión con el fotómetro." & vbCrLf & "No se reciben mediciones correctas", "Fotómetro", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If
                 Next
@@ -708,7 +701,6 @@ stopTest:
             Establecer_Charts_Inactivos(False)
             HabilitarControlesMesa(True)
 
-            'sm86-551
         Catch er As Exception
             ' Any exception ends the test: charts reactivated, the stop routine run, table
             ' controls back, then one general message that does not name the cause.

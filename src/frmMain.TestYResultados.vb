@@ -32,7 +32,7 @@ Partial Public Class frmMain
 
             ' The slider value divided by 200 gives the RPM. Example: a slider value of 400 shows
             ' 2 RPM.
-            dgvResultados.Item("cRPM", PosicionFila).Value = (sldVelocidad.Value * 1) / 200
+            dgvResultados.Item("cRPM", PosicionFila).Value = sldVelocidad.Value / 200
             dgvResultados.Item("cTVuelta", PosicionFila).Value = Serie.TiempoDeVuelta
 
             dgvResultados.Item("cTipoTest", PosicionFila).Value = mvarNumTestVertical
@@ -256,7 +256,7 @@ Partial Public Class frmMain
 
     Private Sub btnMedida_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMedida.Click
 
-        TomarMedidaFotometroV2()
+        TomarMedidaFotometro()
 
     End Sub
 

@@ -328,7 +328,7 @@ Partial Public Class frmMain
 
     Private Function Modo_TestActual() As String
         Try
-            'Si el Tabcontrol1 era test vertical, el mvarTipoTest = TEST_VERTICAL, y cogerá el ángulo en el campo mvarNumTestVertical.
+            'Si el SuperTabControl1 era test vertical, el mvarTipoTest = CTE_TEST_VERTICAL, y cogerá el ángulo en el campo mvarNumTestVertical.
             Dim modo = mvarTipoTest
 
             If mvarTipoTest = "Vert." Then
@@ -423,7 +423,7 @@ Partial Public Class frmMain
                     ' The slider is divided by 200 steps per revolution to give RPM. For example,
                     ' 300 gives 1.5 and 400 gives 2. It comes from the slider, not from the stored
                     ' series.
-                    Me.txtProm_RPM.Text = CInt(Me.sldVelocidad.Value * 1) / 200 ' / 200(pasos/vuelta)
+                    Me.txtProm_RPM.Text = Me.sldVelocidad.Value / 200 ' / 200(pasos/vuelta)
                     Me.txtProm_Tvuelta.Text = SeriePromedio.TiempoDeVuelta()
 
                 Else

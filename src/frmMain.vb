@@ -334,11 +334,11 @@ Partial Public Class frmMain
 
 
     Delegate Function TomarMedidaFotometro_Delegate() As MedidaFotometro
-    Public Invk_TomarmedidaFotometro As New TomarMedidaFotometro_Delegate(AddressOf TomarMedidaFotometroV2)
+    Public Invk_TomarMedidaFotometro As New TomarMedidaFotometro_Delegate(AddressOf TomarMedidaFotometro)
 
     Private Sub TomarMedidaFotometroHilo()
         Try
-            TomarMedidaFotometroV2()
+            TomarMedidaFotometro()
         Catch ex As Exception
 
         End Try
@@ -352,13 +352,13 @@ Partial Public Class frmMain
 
     End Structure
 
-    Private Function TomarMedidaFotometroV2() As MedidaFotometro
+    Private Function TomarMedidaFotometro() As MedidaFotometro
         Dim rslt As New MedidaFotometro
         Try
             ' From a worker thread the measurement is run on the UI thread, because it touches
             ' labels and message boxes, and its result is handed back.
             If Me.InvokeRequired Then
-                Return Me.Invoke(Invk_TomarmedidaFotometro)
+                Return Me.Invoke(Invk_TomarMedidaFotometro)
             Else
                 Dim resp = ""
                 rslt.ResultadoMedicion = False

@@ -1,4 +1,3 @@
-Imports System.Drawing
 Imports Galvinia.mod_S310
 
 ''' <summary>
@@ -82,7 +81,7 @@ Public Class DispositivosTests
         Assert.Equal(Format(Corregido, "##,###,#0.0###") & " lx" & vbCrLf & Format(Corregido * 9, "##,###,##0.0###") & " cd", Medir("2", "0.5", 3))
         ' From a worker thread, as the continuous mode asks for it, the reading comes back too.
         Dim Forma = Ui.Leer(Function() Ui.Principal)
-        Dim Tomar = GetType(Galvinia.frmMain).GetMethod("TomarMedidaFotometroV2", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim Tomar = GetType(Galvinia.frmMain).GetMethod("TomarMedidaFotometro", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim Medida As Galvinia.frmMain.MedidaFotometro = Threading.Tasks.Task.Run(Function() Tomar.Invoke(Forma, Nothing)).Result
         Assert.True(Medida.ResultadoMedicion)
         Assert.True(Medida.Lux > 0)

@@ -1,4 +1,3 @@
-Imports System.Diagnostics
 Imports System.Reflection
 Imports System.Threading
 Imports System.Windows.Forms.DataVisualization.Charting
